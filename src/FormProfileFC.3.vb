@@ -1,0 +1,277 @@
+Option Strict Off
+Option Explicit On
+
+Imports System.Math
+
+Partial Public Class FormProfileFC
+    Inherits System.Windows.Forms.Form
+
+#Region "Variable"
+#End Region
+#Region "Analysis"
+    ''' <summary>
+    ''' Reads grid rows into Xvv, Yvv and Rvv from index 1 and writes a type code from 1 to 9 into
+    ''' column 10. It returns False after the first message on a bad row. The corner radius check
+    ''' only warns and still returns True.
+    ''' </summary>
+    Private Function analysis2(ByVal ist As Integer) As Boolean
+        Dim bf, k As Integer
+        Dim sb, sx, sy, sw, sh, hx As Double
+        Dim su, sz, aa, ka As Double
+        Dim cx, cy, ab, bz, sv As Double
+        Dim ej As Pnt, el, cj As Line
+        ej = New Pnt
+        Num = 0
+        Dim atai As Double
+        Num2 = DataGridView1.RowCount
+        For k = 0 To Num2 - 1
+            txtNo = DataGridView1.Item(0, k).Value
+            txtXV = DataGridView1.Item(1, k).Value
+            txtYV = DataGridView1.Item(2, k).Value
+            txtCorner = DataGridView1.Item(3, k).Value
+            txtBX = DataGridView1.Item(4, k).Value
+            txtBY = DataGridView1.Item(5, k).Value
+            txtAng = DataGridView1.Item(6, k).Value
+            txtBXV = DataGridView1.Item(7, k).Value
+            txtBYV = DataGridView1.Item(8, k).Value
+            txtAng2 = DataGridView1.Item(9, k).Value
+            txtTYPE = DataGridView1.Item(10, k).Value
+            ' A row with no coordinate, base point or angle ends the list, and rows below it are
+            ' ignored.
+            If txtXV = "" And txtYV = "" And txtBX = "" And txtBY = "" And txtAng = "" Then Exit For
+            ' An empty corner radius becomes 0, which skips the corner check for that point.
+            If txtCorner = "" Then
+                sz = 0
+            Else
+                sz = CDbl(txtCorner)
+            End If
+            ' Column 0 is renumbered to the 1-based row position.
+            DataGridView1.Item(0, k).Value = k + 1
+            ' Complete X and Y take precedence, and the base columns of the row are ignored.
+            If txtXV <> "" And txtYV <> "" Then
+                DataGridView1.Item(10, k).Value = 1
+                Num = Num + 1
+                Xvv(Num) = CDbl(txtXV)
+                Yvv(Num) = CDbl(txtYV)
+                Rvv(Num) = sz
+                GoTo Line1
+            End If
+            If txtBX = "" Or txtBY = "" Or txtAng = "" Then
+                If English Then
+                    MsgBox("There is no value.", , "Error!")
+                Else
+                    MsgBox("主座標も補助座標もありません。", , "エラー！")
+                End If
+                analysis2 = False
+                Exit Function
+            Else
+                sb = CDbl(txtBX)
+                sx = CDbl(txtBY)
+                sy = CDbl(txtAng)
+                su = sy * PI / 180
+                If txtXV <> "" And txtYV = "" Then
+                    sw = CDbl(txtXV)
+                    If txtBXV = "" And txtBYV = "" Then
+                        DataGridView1.Item(10, k).Value = 2
+                        Num = Num + 1
+                        Xvv(Num) = sw
+                        ' This is the point on the angle line at the given X. Example: base (0,
+                        ' 0), angle 45 and X 10 give Y 10.
+                        Yvv(Num) = (sw - sb) * Tan(su) + sx
+                        Rvv(Num) = sz
+                    Else
+                        If txtBXV = "" And txtBYV <> "" Then
+                            cx = 0
+                            cy = CDbl(txtBYV)
+                            ' Offsets rotate with the angle: cx runs along the line and cy across
+                            ' it. Example: angle 0, base (10, 0) and cy 5 give (10, 5), so the
+                            ' line moves parallel by 5.
+                            hx = sb + cx * Cos(su) - cy * Sin(su)
+                            sh = sx + cx * Sin(su) + cy * Cos(su)
+                            DataGridView1.Item(10, k).Value = 5
+                            Num = Num + 1
+                            Xvv(Num) = sw
+                            Yvv(Num) = (sw - hx) * Tan(su) + sh
+                            Rvv(Num) = sz
+                        Else
+                            If txtBXV <> "" And txtBYV = "" Then
+                                cx = CDbl(txtBXV)
+                                cy = 0
+                                hx = sb + cx * Cos(su) - cy * Sin(su)
+                                sh = sx + cx * Sin(su) + cy * Cos(su)
+                                ' After an offset along the line, the contour line turns 90
+                                ' degrees to it through the shifted point.
+                                aa = su - PI / 2
+                                DataGridView1.Item(10, k).Value = 7
+                                Num = Num + 1
+                                Xvv(Num) = sw
+                                Yvv(Num) = (sw - hx) * Tan(aa) + sh
+                                Rvv(Num) = sz
+                            Else
+                                If English Then
+                                    MsgBox("Data type is unknown.", , "Error!")
+                                Else
+                                    MsgBox("データのタイプが決まりません。", , "エラー！")
+                                End If
+                                analysis2 = False
+                                Exit Function
+                            End If
+                        End If
+                    End If
+                    GoTo Line1
+                End If
+                If txtXV = "" And txtYV <> "" Then
+                    ka = CDbl(txtYV)
+                    If txtBXV = "" And txtBYV = "" Then
+                        DataGridView1.Item(10, k).Value = 3
+                        Num = Num + 1
+                        ' The same line is solved for X from the given Y. Example: base (0, 0),
+                        ' angle 45 and Y 10 give X 10.
+                        Xvv(Num) = sb + (ka - sx) / Tan(su)
+                        Yvv(Num) = ka
+                        Rvv(Num) = sz
+                    Else
+                        If txtBXV = "" And txtBYV <> "" Then
+                            cx = 0
+                            cy = CDbl(txtBYV)
+                            hx = sb + cx * Cos(su) - cy * Sin(su)
+                            sh = sx + cx * Sin(su) + cy * Cos(su)
+                            DataGridView1.Item(10, k).Value = 6
+                            Num = Num + 1
+                            Xvv(Num) = hx + (ka - sh) / Tan(su)
+                            Yvv(Num) = ka
+                            Rvv(Num) = sz
+                        Else
+                            If txtBXV <> "" And txtBYV = "" Then
+                                cx = CDbl(txtBXV)
+                                cy = 0
+                                hx = sb + cx * Cos(su) - cy * Sin(su)
+                                sh = sx + cx * Sin(su) + cy * Cos(su)
+                                aa = su - PI / 2
+                                DataGridView1.Item(10, k).Value = 8
+                                Num = Num + 1
+                                Xvv(Num) = hx + (ka - sh) / Tan(aa)
+                                Yvv(Num) = ka
+                                Rvv(Num) = sz
+                            Else
+                                If English Then
+                                    MsgBox("Data type is unknown.", , "Error!")
+                                Else
+                                    MsgBox("データのタイプが決まりません。", , "エラー！")
+                                End If
+                                analysis2 = False
+                                Exit Function
+                            End If
+                        End If
+                    End If
+                    GoTo Line1
+                End If
+                If txtXV = "" And txtYV = "" Then
+                    If txtBXV = "" Or txtBYV = "" Then
+                        If English Then
+                            MsgBox("There is no Angle Coordinata.", , "Error!")
+                        Else
+                            MsgBox("角度座標Ｘ，Ｙがありません。", , "エラー！")
+                        End If
+                        analysis2 = False
+                        Exit Function
+                    End If
+                    cx = CDbl(txtBXV)
+                    cy = CDbl(txtBYV)
+                    ' The point is counted before the type 9 checks. A failure there leaves the
+                    ' function, so no half-filled entry is used.
+                    Num = Num + 1
+                    If txtAng2 <> "" Then
+                        DataGridView1.Item(10, k).Value = 9
+                        sv = CDbl(txtAng2)
+                        aa = sv * PI / 180
+                        ' Angles are compared in degrees as entered, so this catches only
+                        ' near-equal values. A bf of 0 from Intsec below gets the same message.
+                        If System.Math.Abs(sy - sv) < 1 Then
+                            If English Then
+                                MsgBox("Difference of Angle1 and Angle2 is less than 1 degree.", , "Error!")
+                            Else
+                                MsgBox("角度と角度２の差が１度より小さいです。", , "エラー！")
+                            End If
+                            analysis2 = False
+                            Exit Function
+                        End If
+                        hx = sb + 100
+                        sh = sx + 100 * Tan(su)
+                        ' This is the angle 1 line through the base point. Its second point lies
+                        ' 100 units further along X.
+                        el = New Line(sb, sx, hx, sh)
+                        hx = cx + 100
+                        sh = cy + 100 * Tan(aa)
+                        ' For type 9 the Angle X and Y columns are an absolute point on the angle
+                        ' 2 line, not offsets from the base point.
+                        cj = New Line(cx, cy, hx, sh)
+                        el.Intsec(cj, ej, bf, ab, bz)
+                        If bf = 0 Then
+                            If English Then
+                                MsgBox("Difference of Angle1 and Angle2 is less than 1 degree.", , "Error!")
+                            Else
+                                MsgBox("角度と角度２の差が１度より小さいです。", , "エラー！")
+                            End If
+                            analysis2 = False
+                            Exit Function
+                        End If
+                        Xvv(Num) = ej.X
+                        Yvv(Num) = ej.Y
+                        Rvv(Num) = sz
+                    Else
+                        DataGridView1.Item(10, k).Value = 4
+                        ' Type 4 is the base point plus the offset rotated by the angle. Example:
+                        ' base (10, 0), angle 90 and offset (5, 0) give (10, 5).
+                        Xvv(Num) = sb + cx * Cos(su) - cy * Sin(su)
+                        Yvv(Num) = sx + cx * Sin(su) + cy * Cos(su)
+                        Rvv(Num) = sz
+                    End If
+                    GoTo Line1
+                End If
+            End If
+Line1:
+        Next k
+        ' Num stays 0 when the first row already ends the list.
+        If Num = 0 Then
+            If English Then
+                MsgBox("There is no data for cutting.", , "Error!")
+            Else
+                MsgBox("切削データがありません。", , "エラー！")
+            End If
+            analysis2 = False
+            Exit Function
+        End If
+        If ist = 1 Then
+            If English Then
+                MsgBox("Data is " & Num & " Lines.")
+            Else
+                MsgBox("データは " & Num & " 行です。")
+            End If
+        End If
+        ' Only interior points have a neighbour on both sides, so the first and last points are
+        ' never checked.
+        For bf = 2 To Num - 1
+            If Rvv(bf) > 0 Then
+                atai = Rvv(bf)
+                el = New Line(Xvv(bf - 1), Yvv(bf - 1), Xvv(bf), Yvv(bf))
+                cj = New Line(Xvv(bf), Yvv(bf), Xvv(bf + 1), Yvv(bf + 1))
+                ej = New Pnt(Xvv(bf + 1), Yvv(bf + 1))
+                ' RorL returning 1 is taken as an inside corner, where CutR plus Nokoshi must fit
+                ' within the corner radius.
+                If el.RorL(ej) = 1 Then
+                    If atai < (CutR + Nokoshi) Then
+                        If English Then
+                            MsgBox("Corner R is less than (cutter radius + Remainder).", , "Error!")
+                        Else
+                            MsgBox("内側コーナーＲが（工具半径＋残し量）より小さいです。", , "エラー！")
+                        End If
+                    End If
+                End If
+            End If
+        Next bf
+        analysis2 = True
+    End Function
+#End Region
+
+End Class
