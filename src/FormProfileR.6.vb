@@ -13,7 +13,7 @@ Partial Public Class FormProfileR
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
         Dim i, j As Integer
         Dim x, y, w As Double ' X座標、Y座標、R
-        Dim mx, my As Double  ' 回転二転した座標
+        Dim mx, my2 As Double  ' 回転二転した座標
         Dim rad As Double
         ' Points are indexed 1 to Num, so Num above 100 would run past these arrays.
         Dim xx(100) As Double
@@ -225,10 +225,10 @@ Partial Public Class FormProfileR
                         w = Rvv(i)
 
                         mx = x * Cos(rad) - y * Sin(rad)
-                        my = x * Sin(rad) + y * Cos(rad)
+                        my2 = x * Sin(rad) + y * Cos(rad)
 
                         x = mx + Xmove
-                        y = my + Ymove
+                        y = my2 + Ymove
 
                         DataGridView1.Rows.Add()
                         DataGridView1.Item(1, i - 1).Value = Format(x, "0.000")

@@ -220,4 +220,50 @@ Module UserRightCheck
         If (SetRegistry(NewKey, "FbtzQsp", Data)) = True Then MakeRegS2 = True Else MakeRegS2 = False : Exit Function
     End Function
 
+    ''' <summary>
+    ''' レジストリのルートキー。1 ClassesRoot、2 CurrentUser、3 LocalMachine、4 Users、5 CurrentConfig。
+    ''' </summary>
+    Public Function GetKey(ByVal n As Integer) As Microsoft.Win32.RegistryKey
+        Select Case n
+            Case 1 : Return Microsoft.Win32.Registry.ClassesRoot
+            Case 2 : Return Microsoft.Win32.Registry.CurrentUser
+            Case 3 : Return Microsoft.Win32.Registry.LocalMachine
+            Case 4 : Return Microsoft.Win32.Registry.Users
+            Case Else : Return Microsoft.Win32.Registry.CurrentConfig
+        End Select
+    End Function
+    '   サブキーを開く。ない時は Nothing
+    Public Function OpenSKey(ByVal Key As Microsoft.Win32.RegistryKey, ByVal Path As String) As Microsoft.Win32.RegistryKey
+        Try
+            Return Key.OpenSubKey(Path)
+        Catch ex As Exception
+            Return Nothing
+        End Try
+    End Function
+    '   サブキーを作るか書込み用に開く。書けない時は Nothing
+    Public Function CreateSKey(ByVal Key As Microsoft.Win32.RegistryKey, ByVal Name As String) As Microsoft.Win32.RegistryKey
+        Try
+            Return Key.CreateSubKey(Name)
+        Catch ex As Exception
+            Return Nothing
+        End Try
+    End Function
+    '   値を読む。ない時は Nothing
+    Public Function GetRegistry(ByVal Key As Microsoft.Win32.RegistryKey, ByVal Name As String) As Object
+        Try
+            Return Key.GetValue(Name)
+        Catch ex As Exception
+            Return Nothing
+        End Try
+    End Function
+    '   値を書く。書けた時は True
+    Public Function SetRegistry(ByVal Key As Microsoft.Win32.RegistryKey, ByVal Name As String, ByVal Data As String) As Boolean
+        Try
+            Key.SetValue(Name, Data)
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
 End Module

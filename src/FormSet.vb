@@ -1,0 +1,3 @@
+' SKELETON: to be written
+Public Class FormSet
+End Class

@@ -1,0 +1,3 @@
+' SKELETON: to be written
+Public Class FormWeb
+End Class
