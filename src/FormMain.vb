@@ -86,8 +86,7 @@ Public Class FormMain
 
             '   (2)  Parameter.ini   ''''''''''''
             If File.Exists(Curdr & "\Parameter.ini") Then
-                Dim sr As StreamReader
-                sr = New StreamReader(Curdr & "\Parameter.ini")
+                Using sr As New StreamReader(Curdr & "\Parameter.ini")
                 UseEditor = sr.ReadLine
                 ' CInt and CDbl throw on a missing or non-numeric line. The Catch below reports
                 ' it, and Hyoji is then skipped, so the Japanese designer labels stay.
@@ -97,7 +96,7 @@ Public Class FormMain
                 G00Hosei = CDbl(sr.ReadLine)
                 G01Hosei = CDbl(sr.ReadLine)
 
-                sr.Close()
+                End Using
             End If
             ' Labels are applied only after both files are read, so they follow the loaded English
             ' value.
