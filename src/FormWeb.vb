@@ -2,7 +2,7 @@
 ''' 最新情報。FormMain.LinkLabel1 と同じアドレスを WebBrowser で開く（モードレス）。
 ''' </summary>
 Public Class FormWeb
-    Friend Const NewsUrl As String = "http://www.ncvendor.example"
+    Private Const NewsUrl As String = "http://www.ncvendor.example"
 
     Private Sub FormWeb_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Text = NewsUrl
