@@ -17,7 +17,7 @@ Public Class MainTests
         Return f
     End Function
 
-    ''' <summary>Closes the main window (which releases the mutex) and what it left open.</summary>
+    ''' <summary>Closes what the main window left open, then the window (its FormClosing closes the mutex).</summary>
     Private Shared Sub CloseAll(ByVal f As FormMain)
         For Each g As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If g IsNot f Then g.Close()
