@@ -6,6 +6,8 @@ Public Class TransformTests
     Implements IDisposable
 
     Private Const Typed As String = "2,1, 20,1, 20,10,5 5,15,"
+    ' 四つの画面の btnEdit は別々に書かれている
+    Private ReadOnly Screens() As String = {"R", "F", "RC", "FC"}
     Private screen As Form
 
     Public Sub New()
@@ -22,6 +24,7 @@ Public Class TransformTests
 
     ' 画面を開いて輪郭を入れる
     Private Sub Open(ByVal name As String)
+        If screen IsNot Nothing Then screen.Close()
         Select Case name
             Case "R" : screen = New FormProfileR
             Case "F" : screen = New FormProfileF
@@ -83,9 +86,11 @@ Public Class TransformTests
     <InlineData(1, "-5.000,15.000,0.000 -20.000,10.000,5.000 -20.000,1.000,0.000 -2.000,1.000,0.000")>
     <InlineData(2, "5.000,-15.000,0.000 20.000,-10.000,5.000 20.000,-1.000,0.000 2.000,-1.000,0.000")>
     Public Sub AddsMirroredCopyReversedAfterTheRows(ByVal choice As Integer, ByVal added As String)
-        Open("R")
-        Assert.Equal({"データは 4 行です。"}, Edit(choice))
-        Assert.Equal(Typed & " " & added, Rows())
+        For Each name As String In Screens
+            Open(name)
+            Assert.Equal({"データは 4 行です。"}, Edit(choice))
+            Assert.Equal(Typed & " " & added, Rows())
+        Next
     End Sub
 
     <Theory>
@@ -95,23 +100,29 @@ Public Class TransformTests
     <InlineData(6, "2.000,-1.000,0.000 20.000,-1.000,0.000 20.000,-10.000,5.000 5.000,-15.000,0.000")>
     <InlineData(7, "5.000,15.000,0.000 20.000,10.000,5.000 20.000,1.000,0.000 2.000,1.000,0.000")>
     Public Sub MirrorsOrReversesInPlace(ByVal choice As Integer, ByVal expected As String)
-        Open("R")
-        Edit(choice)
-        Assert.Equal(expected, Rows())
+        For Each name As String In Screens
+            Open(name)
+            Edit(choice)
+            Assert.Equal(expected, Rows())
+        Next
     End Sub
 
     <Fact>
     Public Sub MovesByXAndY()
-        Open("R")
-        Edit(8, "3", "-1")
-        Assert.Equal("5.000,0.000,0.000 23.000,0.000,0.000 23.000,9.000,5.000 8.000,14.000,0.000", Rows())
+        For Each name As String In Screens
+            Open(name)
+            Edit(8, "3", "-1")
+            Assert.Equal("5.000,0.000,0.000 23.000,0.000,0.000 23.000,9.000,5.000 8.000,14.000,0.000", Rows())
+        Next
     End Sub
 
     <Fact>
     Public Sub RotatesCounterclockwiseAboutTheCentre()
-        Open("R")
-        Edit(9, "20", "1", "90")
-        Assert.Equal("20.000,-17.000,0.000 20.000,1.000,0.000 11.000,1.000,5.000 6.000,-14.000,0.000", Rows())
+        For Each name As String In Screens
+            Open(name)
+            Edit(9, "20", "1", "90")
+            Assert.Equal("20.000,-17.000,0.000 20.000,1.000,0.000 11.000,1.000,5.000 6.000,-14.000,0.000", Rows())
+        Next
     End Sub
 
     ' 各画面の backup / restore (R, RC は EasyProBackup、F, FC は EasyProBackup2)
