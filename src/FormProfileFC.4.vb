@@ -104,6 +104,7 @@ Partial Public Class FormProfileFC
             ' Num.
             L1 = New Line(Xvv(Num - 1), Yvv(Num - 1), Xvv(Num), Yvv(Num))
             L4 = L1.Para(1, kyori)
+            P3 = L4.EP
 
             If ESflag = 1 Then
                 L2 = L1.Para(1, ESLeng)
@@ -249,8 +250,8 @@ Partial Public Class FormProfileFC
                             End If
 
                         End If
-                        ' P3 is set only in this corner branch. It is the end of the latest offset
-                        ' segment and becomes the last contour point written when j reaches Num.
+                        ' P3 is the end of the latest offset segment and becomes the last contour
+                        ' point written when j reaches Num.
                         P3 = L4.EP
                     End If
 

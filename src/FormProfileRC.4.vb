@@ -98,6 +98,7 @@ Partial Public Class FormProfileRC
             End If
             L1 = New Line(Xvv(Num - 1), Yvv(Num - 1), Xvv(Num), Yvv(Num))      'End-(end-1) mase seigen lineNo2
             L18 = L1.Para(1, R)
+            pt1 = L18.EP
             ' With ESflag 1, the exit point extends the last segment by ESLeng. Otherwise it is
             ' the absolute ESX, ESY.
             If ESflag = 1 Then

@@ -184,6 +184,20 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
+    Public Sub A_single_line_on_the_tool_centre_screens_ends_on_its_offset()
+        For Each kind As String In {"RC", "FC"}
+            Open(kind)
+            Check("rbnCood1", "rbnLine1", "rbnCood2", "rbnLine2")
+            Grid.Rows.Clear()
+            Grid.Rows.Add("", "0", "0")
+            Grid.Rows.Add("", "50", "0")
+            Press("btnExe", DialogResult.OK, DialogResult.OK)
+            HasBlock(Nc("a.nc"), If(kind = "RC", "G01X0.000Y6.000Z-2.000", "G01X0.000Y6.000"), "G01X50.000Y6.000", "G01X60.000Y10.000")
+            Ui.Messages(Sub() f.Close())
+        Next
+    End Sub
+
+    <Fact>
     Public Sub Select_puts_the_chosen_folder_in_the_folder_field()
         Open("R")
         Dim chosen As String = Ui.TempDir()
