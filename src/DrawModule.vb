@@ -270,8 +270,9 @@ Public Module DrawModule
     ''' <summary>
     ''' NC ファイルの工具経路を描画データに加える（それまでのデータは残す）。読めない時、
     ''' 解釈できない語がある時は 1 を返し、何も加えない。それ以外は 0。
-    ''' 解釈する語：G00/G01/G02/G03（モーダル）、G90、G92、G40、G41、X Y Z、I J（始点から中心）、
-    ''' F S M D（描画には使わない）、"%"、"( )" のコメント。始めの位置は原点。
+    ''' 解釈する語：G00/G01/G02/G03（モーダル）、G92、X Y Z、I J（始点から中心）、"%"、"( )" のコメント。
+    ''' 経路を変えない G（G17 G20 G21 G40～G44 G49 G54～G59 G61 G64 G69 G80 G90 G94 G97）と
+    ''' O N T H F S M D は読み飛ばす。始めの位置は原点。
     ''' </summary>
     Public Function ncplotC(ByVal path As String) As Integer
         Dim recs As New List(Of Double())
@@ -316,7 +317,7 @@ Public Module DrawModule
                         Select Case v
                             Case 0, 1, 2, 3 : mode = CInt(v)
                             Case 92 : g92set = True
-                            Case 90, 40, 41
+                            Case 17, 20, 21, 40 To 44, 49, 54 To 59, 61, 64, 69, 80, 90, 94, 97
                             Case Else : Return 1
                         End Select
                     Case "X"c : has(1) = True : wv(1) = v
@@ -324,7 +325,7 @@ Public Module DrawModule
                     Case "Z"c : has(3) = True : wv(3) = v
                     Case "I"c : has(4) = True : wv(4) = v
                     Case "J"c : has(5) = True : wv(5) = v
-                    Case "F"c, "S"c, "M"c, "D"c
+                    Case "O"c, "N"c, "T"c, "H"c, "F"c, "S"c, "M"c, "D"c
                     Case Else : Return 1
                 End Select
                 i = j

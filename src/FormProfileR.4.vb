@@ -99,12 +99,12 @@ Partial Public Class FormProfileR
 
             Dim CurZ As Double, TTEndZ As Double
             TTEndZ = RoughH - ZDepth
-            CurZ = RoughH - Pitch
+            CurZ = Math.Max(RoughH - Pitch, TTEndZ)
             Do Until CurZ < TTEndZ
-                ' CurZ starts at exactly RoughH - Pitch, so this equality is true only on the
+                ' CurZ starts at exactly Max(RoughH - Pitch, TTEndZ), so this equality is true only on the
                 ' first pass. With ReturnHeight 0, later passes begin at cut height where the last
                 ' G40 move left the tool, so they feed across to CP1 instead of lifting.
-                If CurZ = RoughH - Pitch Or ReturnHeight = 1 Then
+                If CurZ = Math.Max(RoughH - Pitch, TTEndZ) Or ReturnHeight = 1 Then
                     swr.WriteLine("G00X" & Format(CP1.X, "0.000") & "Y" & Format(CP1.Y, "0.000"))
                     If ZFchange = 0 Then
                         swr.WriteLine("G00Z" & Format(CurZ + Pitch, "0.000"))
@@ -212,7 +212,7 @@ Partial Public Class FormProfileR
                 ' TTEndZ so the last pass lands exactly on depth. After a pass at TTEndZ it steps
                 ' below it to end the loop. Example: RoughH 0, ZDepth 5 and Pitch 2 give passes at
                 ' -2, -4 and -5.
-                If (CurZ - TTEndZ) > Pitch Then
+                If (CurZ - TTEndZ) - Pitch > 0.000001 Then
                     CurZ = CurZ - Pitch
                 ElseIf CurZ = TTEndZ Then
                     CurZ = CurZ - Pitch

@@ -122,12 +122,12 @@ Partial Public Class FormProfileRC
 
             Dim F As Double
             F = RoughH - ZDepth
-            O = RoughH - Pitch
+            O = Math.Max(RoughH - Pitch, F)
             Do While (O >= F)
                 ' Only the first pass, or every pass when ReturnHeight is 1, starts with a rapid
                 ' to the approach point. Otherwise the tool is still at the last depth and feeds
                 ' back to it.
-                If O = RoughH - Pitch Or ReturnHeight = 1 Then
+                If O = Math.Max(RoughH - Pitch, F) Or ReturnHeight = 1 Then
                     swr.WriteLine("G00X" & Format(pt.X, "0.000") & "Y" & Format(pt.Y, "0.000"))
                     ' The tool descends to the previous level, O + Pitch. When ZFchange is set it
                     ' rapids only to O + ZFchange and feeds the rest of the way.
@@ -241,7 +241,7 @@ Partial Public Class FormProfileRC
                 ' Steps one Pitch while more than a Pitch remains, clamps the last pass to F, then
                 ' steps past F to end the loop. Example: RoughH 10, ZDepth 5, Pitch 2 gives passes
                 ' at 8, 6 and 5.
-                If O - F > Pitch Then
+                If O - F - Pitch > 0.000001 Then
                     O -= Pitch
                 ElseIf O = F Then
                     O -= Pitch

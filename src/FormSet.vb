@@ -23,10 +23,19 @@ Public Class FormSet
         End If
     End Sub
 
-    '   数値がすべて読める時だけ値を入れて閉じる。読めない時は何も入れずに開いたまま
+    '   数値がすべて読めて早送り速度が Integer に入る時だけ値を入れて閉じる。読めない時は何も入れずに開いたまま
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        If Not (IsNumeric(txtFastX.Text) And IsNumeric(txtFastY.Text) And IsNumeric(txtFastZ.Text) _
-                And IsNumeric(txtG00Hosei.Text) And IsNumeric(txtG01Hosei.Text)) Then
+        Dim ok As Boolean = IsNumeric(txtFastX.Text) And IsNumeric(txtFastY.Text) And IsNumeric(txtFastZ.Text) _
+                And IsNumeric(txtG00Hosei.Text) And IsNumeric(txtG01Hosei.Text)
+        Dim x, y, z As Integer
+        If ok Then
+            Try
+                x = CInt(txtFastX.Text) : y = CInt(txtFastY.Text) : z = CInt(txtFastZ.Text)
+            Catch ex As OverflowException
+                ok = False
+            End Try
+        End If
+        If Not ok Then
             If English Then
                 MsgBox("Input numbers in Rapid feed and correction.", , "Error!")
             Else
@@ -35,9 +44,9 @@ Public Class FormSet
             Exit Sub
         End If
         UseEditor = txtEditor.Text
-        FastX = CInt(txtFastX.Text)
-        FastY = CInt(txtFastY.Text)
-        FastZ = CInt(txtFastZ.Text)
+        FastX = x
+        FastY = y
+        FastZ = z
         G00Hosei = CDbl(txtG00Hosei.Text)
         G01Hosei = CDbl(txtG01Hosei.Text)
         Me.DialogResult = System.Windows.Forms.DialogResult.OK

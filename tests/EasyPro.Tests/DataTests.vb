@@ -78,6 +78,20 @@ Public Class DataTests
         Return String.Join("|", s)
     End Function
 
+    ' Whether the grid paints anything (the value's text) inside cell (c, i) besides its background.
+    Private Shared Function Painted(ByVal f As Form, ByVal c As Integer, ByVal i As Integer) As Boolean
+        Dim r As Rectangle = Grid(f).GetCellDisplayRectangle(c, i, False)
+        Using bmp As New Bitmap(Grid(f).Width, Grid(f).Height)
+            Grid(f).DrawToBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height))
+            For x As Integer = r.Left + 3 To r.Right - 3
+                For y As Integer = r.Top + 3 To r.Bottom - 3
+                    If bmp.GetPixel(x, y) <> bmp.GetPixel(r.Left + 2, r.Top + 2) Then Return True
+                Next
+            Next
+        End Using
+        Return False
+    End Function
+
     ' The editor runs on its own; wait until it has recorded n arguments.
     Private Shared Sub WaitLines(ByVal path As String, ByVal n As Integer)
         For i As Integer = 1 To 100
@@ -102,13 +116,13 @@ Public Class DataTests
 
     ' --- the screens' jobs ---
 
-    ''' <summary>Closing saves fields, option buttons and grid; opening the screen again restores them.</summary>
+    ''' <summary>Closing saves fields, option buttons and grid; opening the screen again restores and shows them.</summary>
     <Theory>
     <InlineData(GetType(FormProfileR))>
     <InlineData(GetType(FormProfileF))>
     <InlineData(GetType(FormProfileRC))>
     <InlineData(GetType(FormProfileFC))>
-    Public Sub LoadRestoresWhatClosingSaved(ByVal t As Type)
+    Public Sub LoadRestoresAndShowsWhatClosingSaved(ByVal t As Type)
         Dim names() As String = {"txtDia", "txtD", "txtPitch", "txtKaisu", "txtFeed", "txtSpeed", "txtZrapid",
             "txtZFchange", "txtHeight", "txtDepth", "txtLeng1", "txtX1", "txtY1", "txtR1", "txtLeng2", "txtX2",
             "txtY2", "txtR2", "txtDir", "txtFile", "txtFile3"}
@@ -133,6 +147,7 @@ Public Class DataTests
         Assert.Equal(3, Grid(g).RowCount)
         Assert.Equal("1|10|20|5|||||||1", RowText(g, 0))
         Assert.Equal("2||||0|0|45|3|||7", RowText(g, 1))
+        Assert.True(Painted(g, 1, 0))
         g.Close()
     End Sub
 

@@ -243,6 +243,8 @@ Public Class DrawingTests
         For Each txt As String In {
             "%" & vbCrLf & "(TOOL 10.00 PAI  D1)" & vbCrLf & "G90G92X0Y0Z10.000" & vbCrLf & "S1000" & vbCrLf & "F300" & vbCrLf & "M03" & vbCrLf &
                 "G01G41X10.000Y0.000Z-1.000D1" & vbCrLf & "G03X0.000Y10.000I-10.000J0.000" & vbCrLf & "G01G40X0Y0" & vbCrLf & "M05" & vbCrLf & "%",
+            "O1000" & vbCrLf & "N10 G90 G17 G21 G40 G49 G80" & vbCrLf & "N20 T01 M06" & vbCrLf & "N30 G54 G00 X0 Y0" & vbCrLf &
+                "N40 G43 Z10. H01" & vbCrLf & "N50 G01 X10. Y5. F300",
             "G01X10.000Q1",
             "G01XA",
             "G91X10.000",
@@ -250,6 +252,6 @@ Public Class DrawingTests
             File.WriteAllText(Path.Combine(d, "t.nc"), txt)
             res.Add(ncplotC(Path.Combine(d, "t.nc")))
         Next
-        Assert.Equal({1, 0, 1, 1, 1, 1}, res)
+        Assert.Equal({1, 0, 0, 1, 1, 1, 1}, res)
     End Sub
 End Class

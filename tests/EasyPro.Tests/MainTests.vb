@@ -135,7 +135,7 @@ Public Class MainTests
     End Sub
 
     <Fact>
-    Public Sub SetDialog_BlankOrNonNumericNumber_GetsAMessage_StaysOpen_AndStoresNothing()
+    Public Sub SetDialog_BlankNonNumericOrTooLargeNumber_GetsAMessage_StaysOpen_AndStoresNothing()
         Ui.CleanIni()
         Dim f = OpenMain("ENGLISH", "ON", Param)
         Try
@@ -155,12 +155,16 @@ Public Class MainTests
                                                     s.txtG01Hosei.Text = "abc"
                                                     s.OK_Button.PerformClick()
                                                     openAfter.Add(s.Visible)
+                                                    s.txtG01Hosei.Text = "1"
+                                                    s.txtFastX.Text = "3000000000"
+                                                    s.OK_Button.PerformClick()
+                                                    openAfter.Add(s.Visible)
                                                     s.Cancel_Button.PerformClick()
                                                 End Sub)
                               End Sub)
             Assert.Equal("Rapid feed X (mm/min)", label)
-            Assert.Equal({"Input numbers in Rapid feed and correction.", "Input numbers in Rapid feed and correction."}, msgs)
-            Assert.Equal({True, True}, openAfter)
+            Assert.Equal(Enumerable.Repeat("Input numbers in Rapid feed and correction.", 3), msgs)
+            Assert.Equal({True, True, True}, openAfter)
             Assert.Equal({"notepad", "5000", "0.8"}, {UseEditor, CStr(FastZ), CStr(G01Hosei)})
         Finally
             CloseAll(f)

@@ -96,6 +96,24 @@ Public Class ProgramTests
         HasBlock(Nc("c.nc"), {"(--- Z 0.000 ---)", "G01G41X-7.071Y2.929Z0.000D1"}.Concat(body.Skip(1)).ToArray())
     End Sub
 
+    <Theory>
+    <InlineData("R")>
+    <InlineData("RC")>
+    Public Sub Roughing_passes_stop_at_the_depth_and_cut_it_once(ByVal kind As String)
+        Open(kind)
+        Check("rbnAuto1", "rbnArc1", "rbnCood2", "rbnLine2")
+        Fill("txtDepth", "1")
+        Press("btnExe")
+        Dim prog As String = Nc("a.nc")
+        HasBlock(prog, "G00X0.000Y20.000", "G00Z1.000", "(--- Z -1.000 ---)")
+        Assert.Equal(1, Count(prog, "(--- Z "))
+        Fill("txtDepth", "0.9", "txtPitch", "0.3")
+        Press("btnExe")
+        prog = Nc("a.nc")
+        Assert.Equal(3, Count(prog, "(--- Z "))
+        Assert.Equal(1, Count(prog, "(--- Z -0.900 ---)"))
+    End Sub
+
     <Fact>
     Public Sub Finishing_G41_repeats_the_contour_kaisu_times()
         Open("F")
