@@ -114,6 +114,7 @@ Public Class FormMain
         Dim fp As New FormProfileR
         If UserRightCheck.UserCheckRight() Then
             fp.ShowDialog()
+            fp.Dispose()
         End If
     End Sub
 
@@ -121,18 +122,21 @@ Public Class FormMain
         Dim fp As New FormProfileF
         If UserRightCheck.UserCheckRight() Then
             fp.ShowDialog()
+            fp.Dispose()
         End If
     End Sub
     Private Sub btnProfileRC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnProfileRC.Click
         Dim fp As New FormProfileRC
         If UserRightCheck.UserCheckRight() Then
             fp.ShowDialog()
+            fp.Dispose()
         End If
     End Sub
     Private Sub btnProfileFC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnProfileFC.Click
         Dim fp As New FormProfileFC
         If UserRightCheck.UserCheckRight() Then
             fp.ShowDialog()
+            fp.Dispose()
         End If
     End Sub
 
@@ -141,6 +145,7 @@ Public Class FormMain
         Dim fp As New FormNCdisp
         If UserRightCheck.UserCheckRight() Then
             fp.ShowDialog()
+            fp.Dispose()
 
         End If
 
@@ -150,6 +155,7 @@ Public Class FormMain
         ' Opens without the rights check that the contour screens use.
         Dim fp As New UserFormMente
         fp.ShowDialog()
+        fp.Dispose()
     End Sub
 
     ''' <summary>
@@ -220,6 +226,7 @@ Public Class FormMain
         Dim fp As New FormSet
 
         fp.ShowDialog()
+        fp.Dispose()
 
     End Sub
 End Class

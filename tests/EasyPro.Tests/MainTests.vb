@@ -172,6 +172,34 @@ Public Class MainTests
     End Sub
 
     <Fact>
+    Public Sub SetAndMaintenanceDialogs_AreDisposedWhenTheyClose()
+        Ui.CleanIni()
+        Dim f = OpenMain("ENGLISH", "ON", Param)
+        Try
+            Dim shown As New List(Of Form)
+            ' Under Mono, finalizing an undisposed dialog that owned a message box ends the process.
+            Dim msgs = Ui.Run(Sub() f.btnSet.PerformClick(),
+                              Sub(g)
+                                  shown.Add(g)
+                                  g.BeginInvoke(Sub()
+                                                    CType(g, FormSet).txtFastX.Text = "abc"
+                                                    CType(g, FormSet).OK_Button.PerformClick()
+                                                    CType(g, FormSet).Cancel_Button.PerformClick()
+                                                End Sub)
+                              End Sub)
+            Ui.Run(Sub() f.btnMainte.PerformClick(),
+                   Sub(g)
+                       shown.Add(g)
+                       CType(g, UserFormMente).btnClose.PerformClick()
+                   End Sub)
+            Assert.Single(msgs)
+            Assert.Equal({True, True}, shown.Select(Function(g) g.IsDisposed))
+        Finally
+            CloseAll(f)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Maintenance_ListsEachAdapterTypeAndAddress_AsGetUsrCodeComparesThem()
         Ui.CleanIni()
         Dim f = OpenMain("JAPANESE", "ON", Param)
