@@ -141,10 +141,12 @@ Public Class MainTests
         Try
             Dim openAfter As New List(Of Boolean)
             Dim label As String = ""
+            Dim dlg As Form = Nothing
             ' OK is pressed after the helper's timer tick, so the timer can answer the messages.
             Dim msgs = Ui.Run(Sub() f.btnSet.PerformClick(),
                               Sub(g)
                                   Dim s = CType(g, FormSet)
+                                  dlg = g
                                   label = s.Label2.Text
                                   s.BeginInvoke(Sub()
                                                     s.txtEditor.Text = "vi"
@@ -166,34 +168,8 @@ Public Class MainTests
             Assert.Equal(Enumerable.Repeat("Input numbers in Rapid feed and correction.", 3), msgs)
             Assert.Equal({True, True, True}, openAfter)
             Assert.Equal({"notepad", "5000", "0.8"}, {UseEditor, CStr(FastZ), CStr(G01Hosei)})
-        Finally
-            CloseAll(f)
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub SetAndMaintenanceDialogs_AreDisposedWhenTheyClose()
-        Ui.CleanIni()
-        Dim f = OpenMain("ENGLISH", "ON", Param)
-        Try
-            Dim shown As New List(Of Form)
             ' Under Mono, finalizing an undisposed dialog that owned a message box ends the process.
-            Dim msgs = Ui.Run(Sub() f.btnSet.PerformClick(),
-                              Sub(g)
-                                  shown.Add(g)
-                                  g.BeginInvoke(Sub()
-                                                    CType(g, FormSet).txtFastX.Text = "abc"
-                                                    CType(g, FormSet).OK_Button.PerformClick()
-                                                    CType(g, FormSet).Cancel_Button.PerformClick()
-                                                End Sub)
-                              End Sub)
-            Ui.Run(Sub() f.btnMainte.PerformClick(),
-                   Sub(g)
-                       shown.Add(g)
-                       CType(g, UserFormMente).btnClose.PerformClick()
-                   End Sub)
-            Assert.Single(msgs)
-            Assert.Equal({True, True}, shown.Select(Function(g) g.IsDisposed))
+            Assert.True(dlg.IsDisposed)
         Finally
             CloseAll(f)
         End Try
@@ -205,17 +181,18 @@ Public Class MainTests
         Dim f = OpenMain("JAPANESE", "ON", Param)
         Try
             Dim rows As New List(Of String())
-            Dim opened As String = ""
+            Dim opened As Form = Nothing
             Dim msgs = Ui.Run(Sub() f.btnMainte.PerformClick(),
                               Sub(g)
-                                  opened = g.GetType().Name
+                                  opened = g
                                   For Each it As ListViewItem In CType(g, UserFormMente).lvwCode.Items
                                       rows.Add({it.SubItems(0).Text, it.SubItems(1).Text})
                                   Next
                                   CType(g, UserFormMente).btnClose.PerformClick()
                               End Sub)
             Assert.Empty(msgs)
-            Assert.Equal("UserFormMente", opened)
+            Assert.Equal("UserFormMente", opened.GetType().Name)
+            Assert.True(opened.IsDisposed)
             Dim nics = NetworkInterface.GetAllNetworkInterfaces()
             Assert.Equal(nics.Length, rows.Count)
             For i As Integer = 0 To nics.Length - 1
