@@ -16,6 +16,17 @@ Partial Public Class FormProfileF
             End If
             Return False
         End If
+        ' Each of the nine must also read as a number before it is converted below.
+        If IsNumeric(txtZrapid.Text) = False Or IsNumeric(txtZFchange.Text) = False Or IsNumeric(txtHeight.Text) = False Or _
+           IsNumeric(txtDepth.Text) = False Or IsNumeric(txtDia.Text) = False Or IsNumeric(txtD.Text) = False Or _
+           IsNumeric(txtFeed.Text) = False Or IsNumeric(txtSpeed.Text) = False Or IsNumeric(txtKaisu.Text) = False Then
+            If English Then
+                MsgBox("There is a value that is not a number.", , "Error!")
+            Else
+                MsgBox("数値でないデータがあります。", , "エラー！")
+            End If
+            Return False
+        End If
 
         CutterD = CDbl(txtDia.Text)
         If CutterD <= 0 Then
@@ -95,7 +106,7 @@ Partial Public Class FormProfileF
         ' before.
         If rbnAuto1.Checked = True Then
             APflag = 1
-            If txtLeng1.Text = "" Then
+            If IsNumeric(txtLeng1.Text) = False Then
                 If English Then
                     MsgBox("There is no Approach point Length.", , "Error!")
                 Else
@@ -116,7 +127,7 @@ Partial Public Class FormProfileF
             End If
         Else
             APflag = 0
-            If txtX1.Text = "" Or txtY1.Text = "" Then
+            If IsNumeric(txtX1.Text) = False Or IsNumeric(txtY1.Text) = False Then
                 If English Then
                     MsgBox("There is no Approach coordinate.", , "Error!")
                 Else
@@ -131,7 +142,7 @@ Partial Public Class FormProfileF
         ' combination of the two is accepted.
         If rbnArc1.Checked = True Then
             ARCflag1 = 1
-            If txtR1.Text = "" Then
+            If IsNumeric(txtR1.Text) = False Then
                 If English Then
                     MsgBox("There is no Approach radius.", , "Error!")
                 Else
@@ -154,7 +165,7 @@ Partial Public Class FormProfileF
 
         If rbnAuto2.Checked = True Then
             ESflag = 1
-            If txtLeng2.Text = "" Then
+            If IsNumeric(txtLeng2.Text) = False Then
                 If English Then
                     MsgBox("There is no Escape point Length.", , "Error!")
                 Else
@@ -173,7 +184,7 @@ Partial Public Class FormProfileF
             End If
         Else
             ESflag = 0
-            If txtX2.Text = "" Or txtY2.Text = "" Then
+            If IsNumeric(txtX2.Text) = False Or IsNumeric(txtY2.Text) = False Then
                 If English Then
                     MsgBox("There is no Escape coordinate.", , "Error!")
                 Else
@@ -186,7 +197,7 @@ Partial Public Class FormProfileF
         End If
         If rbnArc2.Checked = True Then
             ARCflag2 = 1
-            If txtR2.Text = "" Then
+            If IsNumeric(txtR2.Text) = False Then
                 If English Then
                     MsgBox("There is no Escape radius.", , "Error!")
                 Else

@@ -53,6 +53,18 @@ Partial Public Class FormProfileF
             If txtXV = "" And txtYV = "" And txtBX = "" And txtBY = "" And txtAng = "" Then
                 Exit For
             End If
+            ' A filled cell must hold a number before it is converted below.
+            For Each cell As String In {txtXV, txtYV, txtCorner, txtBX, txtBY, txtAng, txtBXV, txtBYV, txtAng2}
+                If cell <> "" And IsNumeric(cell) = False Then
+                    If English = True Then
+                        MsgBox("There is a value that is not a number.", , "Error!")
+                    Else
+                        MsgBox("数値でないデータがあります。", , "エラー！")
+                    End If
+                    analysis2 = False
+                    Exit Function
+                End If
+            Next
 
             ' An empty corner means no radius; such points are skipped by the inner corner check
             ' below.
@@ -296,9 +308,9 @@ Partial Public Class FormProfileF
 
                     b = angl2 * Math.PI / 180.0
 
-                    ' Compares the raw degree values. A flg of 0 from Intsec is handled below with
-                    ' the same message.
-                    If Math.Abs(angl - angl2) < 1.0 Then
+                    ' Compares the degree values as directions, so 0 and 180 are the same line. A
+                    ' flg of 0 from Intsec is handled below with the same message.
+                    If Math.Abs(Math.IEEERemainder(angl - angl2, 180.0)) < 1.0 Then
 
                         'エラー（角度と角度２の差が１度より小さい）
 

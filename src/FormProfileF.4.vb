@@ -214,6 +214,9 @@ Partial Public Class FormProfileF
                                     ' that row is skipped. Changing the loop variable inside a VB
                                     ' For loop does carry into the next iteration.
                                     flag = flag + 1
+                                Else
+                                    ' No arc fits the three lines, so the point is cut as a sharp corner.
+                                    swr.WriteLine("G01X" & Format(Xvv(flag), "0.000") & "Y" & Format(Yvv(flag), "0.000"))
                                 End If
                             Else
                                 ' A negative value without a matching next row is cut as a sharp
@@ -350,6 +353,9 @@ Partial Public Class FormProfileF
                                            "I" & Format(Sarc1.Cpt.X - Sarc1.Spt.X, "0.000") & "J" & Format(Sarc1.Cpt.Y - Sarc1.Spt.Y, "0.000"))
                                 End If
                                 flag = flag + 1
+                            Else
+                                ' No arc fits the three lines, so the point is cut as a sharp corner.
+                                swc.WriteLine("G01X" & Format(Xvv(flag), "0.000") & "Y" & Format(Yvv(flag), "0.000"))
                             End If
                         Else
                             swc.WriteLine("G01X" & Format(Xvv(flag), "0.000") & "Y" & Format(Yvv(flag), "0.000"))
@@ -382,6 +388,9 @@ Partial Public Class FormProfileF
 
         Catch ex As Exception
             MsgBox(ex.Message)
+            ' A program file left open by the error is closed, so it can be written again.
+            If swr IsNot Nothing Then swr.Close()
+            If swc IsNot Nothing Then swc.Close()
 
         End Try
     End Sub
@@ -465,8 +474,7 @@ Partial Public Class FormProfileF
 
             '  Data Grid Save
             Dim swr2 As New System.IO.StreamWriter(Curdr & "\EasyProfileData.ini")
-            ' RowCount can include the empty new-row line. The empty-row test below ends the loop
-            ' there.
+            ' RowCount can include the empty new-row line. The empty-row test below skips it.
             Num2 = DataGridView1.RowCount
             For iNum = 0 To Num2 - 1
                 txtNo = CStr(DataGridView1(0, iNum).Value)
@@ -481,9 +489,9 @@ Partial Public Class FormProfileF
                 txtAng2 = CStr(DataGridView1(9, iNum).Value)
                 txtTYPE = CStr(DataGridView1(10, iNum).Value)
 
-                ' Saving stops at the first row where X, Y, BX, BY and Ang are all empty. Rows
-                ' after such a row are not saved.
-                If txtXV = "" And txtYV = "" And txtBX = "" And txtBY = "" And txtAng = "" Then Exit For
+                ' A row where X, Y, BX, BY and Ang are all empty is not saved. Rows after such a
+                ' row are.
+                If txtXV = "" And txtYV = "" And txtBX = "" And txtBY = "" And txtAng = "" Then Continue For
                 ' There are eleven fields separated by "|". A "|" typed into a cell would shift
                 ' every later field on that line.
                 swr2.WriteLine(txtNo & "|" & txtXV & "|" & txtYV & "|" & txtCorner & "|" & txtBX & "|" & txtBY & "|" & txtAng & _

@@ -11,7 +11,7 @@ Partial Public Class FormProfileF
         Dim str As String
         Try
             If System.IO.File.Exists(Curdr & "\EasyProfile2.ini") Then
-                Dim sr As New System.IO.StreamReader(Curdr & "\EasyProfile2.ini")
+                Using sr As New System.IO.StreamReader(Curdr & "\EasyProfile2.ini")
                 txtDia.Text = sr.ReadLine
                 txtD.Text = sr.ReadLine
                 txtKaisu.Text = sr.ReadLine
@@ -74,13 +74,13 @@ Partial Public Class FormProfileF
                 Else
                     rbnLine2.Checked = True
                 End If
-                sr.Close()
+                End Using
             End If
 
             ' rows are addressed by cnt from 0, which matches the added rows only while the grid
             ' starts empty at load.
             If System.IO.File.Exists(Curdr & "\EasyProfileData.ini") Then
-                Dim sr As New System.IO.StreamReader(Curdr & "\EasyProfileData.ini")
+                Using sr As New System.IO.StreamReader(Curdr & "\EasyProfileData.ini")
                 Dim a() As String
                 Dim cnt As Integer
 
@@ -106,7 +106,7 @@ Partial Public Class FormProfileF
                     DataGridView1.Item(10, cnt).Value = a(10) 'データを設定
                     cnt = cnt + 1
                 Loop
-                sr.Close()
+                End Using
             End If
 
             '日本語と英語
@@ -292,7 +292,8 @@ Partial Public Class FormProfileF
             Ssr = New System.IO.StreamReader(tmpstr)
             Dim tmp As String
 
-            j = 0
+            Dim StartRow As Integer = DataGridView1.RowCount - 1
+            j = StartRow
             ' DataMode and DataUnit are read only after DialogData has closed with a result other
             ' than Cancel.
             If DataMode = 1 Then
@@ -302,8 +303,8 @@ Partial Public Class FormProfileF
                     If tmp Is Nothing Then Exit Do
                     a = tmp.Split("|") 'データを分割する
                     DataGridView1.Rows.Add()
-                    ' j starts at 0, so values are written into rows from the top down. The grid
-                    ' is expected to be empty before this read.
+                    ' j starts at RowCount - 1, so the rows are added after the rows already in
+                    ' the grid.
                     DataGridView1.Item(0, j).Value = a(0) 'データを設定
                     DataGridView1.Item(1, j).Value = a(1) 'データを設定
                     DataGridView1.Item(2, j).Value = a(2) 'データを設定
@@ -335,7 +336,7 @@ Partial Public Class FormProfileF
                         sue = 1
                     End If
                 End If
-                ' Unlike DataMode 1, this starts at RowCount - 1, so the NC points are added after
+                ' As in DataMode 1, this starts at RowCount - 1, so the NC points are added after
                 ' the rows already in the grid.
                 j = DataGridView1.RowCount - 1
                 Do
@@ -355,16 +356,14 @@ Partial Public Class FormProfileF
             Ssr.Close()
 
             If English Then
-                ' In NC mode j started at RowCount - 1, so this count also includes rows that were
-                ' in the grid before reading.
-                MsgBox(j & " lines are read.")
+                MsgBox(j - StartRow & " lines are read.")
             Else
-                MsgBox(j & " 件読み込みました。")
+                MsgBox(j - StartRow & " 件読み込みました。")
             End If
 
         Catch ex As Exception
             MsgBox(ex.Message)
-            Ssr.Close()
+            If Ssr IsNot Nothing Then Ssr.Close()
         End Try
 
     End Sub
@@ -523,7 +522,7 @@ Partial Public Class FormProfileF
             sw = New System.IO.StreamWriter(tmpstr)
 
             ' Num2 is set to the full row count, including a trailing blank row. The empty-row
-            ' test below ends the loop before any blank row is written.
+            ' test below keeps any blank row from being written.
             Num2 = DataGridView1.RowCount
             For i = 0 To Num2 - 1
                 txtNo = DataGridView1(0, i).Value
@@ -537,11 +536,11 @@ Partial Public Class FormProfileF
                 txtBYV = DataGridView1(8, i).Value
                 txtAng2 = DataGridView1(9, i).Value
                 txtTYPE = DataGridView1(10, i).Value
-                ' A row whose X, Y, Base X, Base Y and Angle are all empty ends the file, and no
-                ' row below it is written. An empty cell reads as Nothing, and Nothing = "" is
-                ' True in VB, so the grid's blank new-row entry also stops the loop. Corner R, Sub
-                ' X/Y, Angle2 and Typ are not part of this test.
-                If txtXV = "" And txtYV = "" And txtBX = "" And txtBY = "" And txtAng = "" Then Exit For
+                ' A row whose X, Y, Base X, Base Y and Angle are all empty, such as an inserted
+                ' row not yet filled in, is not written; the rows below it are. An empty cell
+                ' reads as Nothing, and Nothing = "" is True in VB, so the grid's blank new-row
+                ' entry is skipped too. Corner R, Sub X/Y, Angle2 and Typ are not part of this test.
+                If txtXV = "" And txtYV = "" And txtBX = "" And txtBY = "" And txtAng = "" Then Continue For
                 ' Eleven fields joined by "|", the same layout that Load and Read Data (DataMode
                 ' 1) split on "|". A value that contains "|" would shift every later field when
                 ' the file is read back.

@@ -18,6 +18,17 @@ Partial Public Class FormProfileFC
             End If
             Return False
         End If
+        ' Each of the nine must also read as a number before it is converted below.
+        If IsNumeric(txtZrapid.Text) = False Or IsNumeric(txtZFchange.Text) = False Or IsNumeric(txtHeight.Text) = False Or _
+           IsNumeric(txtDepth.Text) = False Or IsNumeric(txtDia.Text) = False Or IsNumeric(txtD.Text) = False Or _
+           IsNumeric(txtFeed.Text) = False Or IsNumeric(txtSpeed.Text) = False Or IsNumeric(txtKaisu.Text) = False Then
+            If English Then
+                MsgBox("There is a value that is not a number.", MsgBoxStyle.OkOnly, "Error!")
+            Else
+                MsgBox("数値でないデータがあります。", MsgBoxStyle.OkOnly, "エラー！")
+            End If
+            Return False
+        End If
 
         CutterD = CDbl(txtDia.Text)
         If CutterD <= 0 Then
@@ -102,7 +113,7 @@ Partial Public Class FormProfileFC
         ' Whichever values are not read keep what they held before.
         If rbnAuto1.Checked = True Then
             APflag = 1
-            If txtLeng1.Text = "" Then
+            If IsNumeric(txtLeng1.Text) = False Then
                 If English Then
                     MsgBox("There is no Approach point Length.", MsgBoxStyle.OkOnly, "Error!")
                 Else
@@ -125,7 +136,7 @@ Partial Public Class FormProfileFC
             End If
         Else
             APflag = 0
-            If txtX1.Text = "" Or txtY1.Text = "" Then
+            If IsNumeric(txtX1.Text) = False Or IsNumeric(txtY1.Text) = False Then
                 If English Then
                     MsgBox("There is no Approach coordinate.", MsgBoxStyle.OkOnly, "Error!")
                 Else
@@ -142,7 +153,7 @@ Partial Public Class FormProfileFC
         ' combinations can occur.
         If rbnArc1.Checked = True Then
             ARCflag1 = 1
-            If txtR1.Text = "" Then
+            If IsNumeric(txtR1.Text) = False Then
                 If English Then
                     MsgBox("There is no Approach radius.", MsgBoxStyle.OkOnly, "Error!")
                 Else
@@ -166,7 +177,7 @@ Partial Public Class FormProfileFC
 
         If rbnAuto2.Checked = True Then
             ESflag = 1
-            If txtLeng2.Text = "" Then
+            If IsNumeric(txtLeng2.Text) = False Then
                 If English Then
                     MsgBox("There is no Escape point Length.", MsgBoxStyle.OkOnly, "Error!")
                 Else
@@ -186,7 +197,7 @@ Partial Public Class FormProfileFC
             End If
         Else
             ESflag = 0
-            If txtX2.Text = "" Or txtY2.Text = "" Then
+            If IsNumeric(txtX2.Text) = False Or IsNumeric(txtY2.Text) = False Then
                 If English Then
                     MsgBox("There is no Escape coordinate.", MsgBoxStyle.OkOnly, "Error!")
                 Else
@@ -201,7 +212,7 @@ Partial Public Class FormProfileFC
 
         If rbnArc2.Checked = True Then
             ARCflag2 = 1
-            If txtR2.Text = "" Then
+            If IsNumeric(txtR2.Text) = False Then
                 If English Then
                     MsgBox("There is no Escape radius.", MsgBoxStyle.OkOnly, "Error!")
                 Else

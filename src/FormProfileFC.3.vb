@@ -39,6 +39,18 @@ Partial Public Class FormProfileFC
             ' A row with no coordinate, base point or angle ends the list, and rows below it are
             ' ignored.
             If txtXV = "" And txtYV = "" And txtBX = "" And txtBY = "" And txtAng = "" Then Exit For
+            ' A filled cell must hold a number before it is converted below.
+            For Each cell As String In {txtXV, txtYV, txtCorner, txtBX, txtBY, txtAng, txtBXV, txtBYV, txtAng2}
+                If cell <> "" And IsNumeric(cell) = False Then
+                    If English = True Then
+                        MsgBox("There is a value that is not a number.", , "Error!")
+                    Else
+                        MsgBox("数値でないデータがあります。", , "エラー！")
+                    End If
+                    analysis2 = False
+                    Exit Function
+                End If
+            Next
             ' An empty corner radius becomes 0, which skips the corner check for that point.
             If txtCorner = "" Then
                 sz = 0
@@ -185,9 +197,9 @@ Partial Public Class FormProfileFC
                         DataGridView1.Item(10, k).Value = 9
                         sv = CDbl(txtAng2)
                         aa = sv * PI / 180
-                        ' Angles are compared in degrees as entered, so this catches only
-                        ' near-equal values. A bf of 0 from Intsec below gets the same message.
-                        If System.Math.Abs(sy - sv) < 1 Then
+                        ' Angles are compared in degrees as directions, so 0 and 180 are the same
+                        ' line. A bf of 0 from Intsec below gets the same message.
+                        If System.Math.Abs(System.Math.IEEERemainder(sy - sv, 180)) < 1 Then
                             If English Then
                                 MsgBox("Difference of Angle1 and Angle2 is less than 1 degree.", , "Error!")
                             Else

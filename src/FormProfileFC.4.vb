@@ -242,6 +242,12 @@ Partial Public Class FormProfileFC
                                     ' The arc already covers vertex j+1, so that vertex is
                                     ' skipped. This happens only when Arc3Line succeeds.
                                     j = j + 1
+                                Else
+                                    ' No arc fits the three lines, so the corner is cut sharp on the offsets.
+                                    L4 = L2.Para(1, kyori)
+                                    E0 = L3.EP
+                                    L3.Intsec(L4, E0, flag1, x2, y11)
+                                    swr.WriteLine("G01X" & Format(E0.X, "0.000") & "Y" & Format(E0.Y, "0.000"))
                                 End If
                             Else
                                 E0 = L3.EP
@@ -399,6 +405,12 @@ Partial Public Class FormProfileFC
 
                                 End If
                                 j = j + 1
+                            Else
+                                ' No arc fits the three lines, so the corner is cut sharp on the offsets.
+                                L4 = L2.Para(1, kyori)
+                                E0 = L3.EP
+                                L3.Intsec(L4, E0, flag1, x2, y11)
+                                swc.WriteLine("G01X" & Format(E0.X, "0.000") & "Y" & Format(E0.Y, "0.000"))
                             End If
                         Else
                             E0 = L3.EP
@@ -430,6 +442,9 @@ Partial Public Class FormProfileFC
 
         Catch ex As Exception
             MsgBox(ex.Message)
+            ' A program file left open by the error is closed, so it can be written again.
+            If swr IsNot Nothing Then swr.Close()
+            If swc IsNot Nothing Then swc.Close()
         End Try
     End Sub
     Private Sub btnSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelect.Click
@@ -508,8 +523,8 @@ Partial Public Class FormProfileFC
 
             sw.Close()
             Dim sw2 As New System.IO.StreamWriter(Curdr & "\EasyProfileData.ini")
-            ' Saving stops at the first row whose XV, YV, BX, BY and Ang cells are all empty. Rows
-            ' below that row are not saved.
+            ' A row whose XV, YV, BX, BY and Ang cells are all empty is not saved. Rows below
+            ' that row are.
             Num2 = DataGridView1.RowCount
             For i As Integer = 0 To Num2 - 1
                 txtNo = DataGridView1.Item(0, i).Value
@@ -524,7 +539,7 @@ Partial Public Class FormProfileFC
                 txtAng2 = DataGridView1.Item(9, i).Value
                 txtTYPE = DataGridView1.Item(10, i).Value
                 If txtXV = "" And txtYV = "" And txtBX = "" And txtBY = "" And txtAng = "" Then
-                    Exit For
+                    Continue For
                 End If
                 ' Fields are joined with "|". A cell containing "|" would be read back as an extra
                 ' field.

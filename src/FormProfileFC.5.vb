@@ -18,7 +18,7 @@ Partial Public Class FormProfileFC
             ' One value per line in this fixed order. Adding or removing a line shifts every later
             ' field, so a writer of this file must use the same order.
             If File.Exists(Curdr & "\EasyProfileC2.ini") Then
-                Dim sR As StreamReader = New StreamReader(Curdr & "\EasyProfileC2.ini")
+                Using sR As StreamReader = New StreamReader(Curdr & "\EasyProfileC2.ini")
                 txtDia.Text = sR.ReadLine
                 txtD.Text = sR.ReadLine
                 txtKaisu.Text = sR.ReadLine
@@ -81,11 +81,11 @@ Partial Public Class FormProfileFC
                     rbnLine2.Checked = True
                 End If
 
-                sR.Close()
+                End Using
             End If
             'EasyProfileData.iniを読み込む
             If File.Exists(Curdr & "\EasyProfileData.ini") Then
-                Dim sR2 As StreamReader = New StreamReader(Curdr & "\EasyProfileData.ini")
+                Using sR2 As StreamReader = New StreamReader(Curdr & "\EasyProfileData.ini")
                 i = 0
                 Do
                     a = sR2.ReadLine
@@ -111,7 +111,7 @@ Partial Public Class FormProfileFC
                     i = i + 1
                 Loop
 
-                sR2.Close()
+                End Using
             End If
             If English Then
                 Me.Text = "Easy Profile Finish  (TOOL CENTER)"
@@ -273,10 +273,11 @@ Partial Public Class FormProfileFC
             End If
             fname = OpenFileDialog1.FileName
             Ssr = New StreamReader(fname)
-            rowCount = 0
+            Dim StartRow As Integer = DataGridView1.RowCount - 1
+            rowCount = StartRow
 
-            ' Mode 1 reads the same pipe format that btnWrite saves. The rows are written from
-            ' grid index 0 upward.
+            ' Mode 1 reads the same pipe format that btnWrite saves. The rows are added after
+            ' the rows already in the grid.
             If DataMode = 1 Then
                 Do
                     Tmp = Ssr.ReadLine()
@@ -330,13 +331,13 @@ Partial Public Class FormProfileFC
             End If
             Ssr.Close()
             If English Then
-                MsgBox(rowCount & " lines are read.")
+                MsgBox(rowCount - StartRow & " lines are read.")
             Else
-                MsgBox(rowCount & " 件読み込みました。")
+                MsgBox(rowCount - StartRow & " 件読み込みました。")
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
-            Ssr.Close()
+            If Ssr IsNot Nothing Then Ssr.Close()
         End Try
     End Sub
 
@@ -475,7 +476,7 @@ Partial Public Class FormProfileFC
                     Exit Sub
                 End If
                 Dim sw As StreamWriter = New StreamWriter(.FileName)
-                ' Num2 counts the trailing new-entry row too. The Exit For below keeps it from
+                ' Num2 counts the trailing new-entry row too. The Continue For below keeps it from
                 ' being written.
                 Num2 = DataGridView1.RowCount
                 For i = 0 To Num2 - 1
@@ -490,12 +491,12 @@ Partial Public Class FormProfileFC
                     txtBYV = DataGridView1.Item(8, i).Value
                     txtAng2 = DataGridView1.Item(9, i).Value
                     txtTYPE = DataGridView1.Item(10, i).Value
-                    ' The first row whose X, Y, Base X, Base Y and Angle are all empty ends the
-                    ' file. An empty cell's Nothing equals "" here, so the grid's trailing
-                    ' new-entry row is never written, and a blank row in the middle drops every
-                    ' row below it. Corner R, Sub X, Sub Y, Angle2 and Typ do not count toward
-                    ' this test.
-                    If txtXV = "" And txtYV = "" And txtBX = "" And txtBY = "" And txtAng = "" Then Exit For
+                    ' A row whose X, Y, Base X, Base Y and Angle are all empty is not written. An
+                    ' empty cell's Nothing equals "" here, so the grid's trailing new-entry row is
+                    ' never written, and a blank row in the middle is left out while the rows
+                    ' below it are kept. Corner R, Sub X, Sub Y, Angle2 and Typ do not count
+                    ' toward this test.
+                    If txtXV = "" And txtYV = "" And txtBX = "" And txtBY = "" And txtAng = "" Then Continue For
                     ' Fields are joined with "|" and nothing is escaped, so a cell containing "|"
                     ' shifts the fields when the file is read back.
                     sw.WriteLine(txtNo & "|" & txtXV & "|" & txtYV & "|" & txtCorner & "|" & txtBX & "|" & txtBY & "|" & txtAng & "|" & txtBXV & "|" & txtBYV & "|" & txtAng2 & "|" & txtTYPE)

@@ -21,6 +21,17 @@ Partial Public Class FormProfileR
             End If
             Return False
         End If
+        ' Each of the nine must also read as a number before it is converted below.
+        If IsNumeric(txtZrapid.Text) = False Or IsNumeric(txtZFchange.Text) = False Or IsNumeric(txtHeight.Text) = False Or _
+           IsNumeric(txtDepth.Text) = False Or IsNumeric(txtDia.Text) = False Or IsNumeric(txtD.Text) = False Or _
+           IsNumeric(txtFeed.Text) = False Or IsNumeric(txtSpeed.Text) = False Or IsNumeric(txtPitch.Text) = False Then
+            If English = True Then
+                MsgBox("There is a value that is not a number.", MsgBoxStyle.OkOnly, "Error!")
+            Else
+                MsgBox("数値でないデータがあります。", MsgBoxStyle.OkOnly, "エラー！")
+            End If
+            Return False
+        End If
 
         CutterD = txtDia.Text
         If CutterD <= 0 Then
@@ -112,7 +123,7 @@ Partial Public Class FormProfileR
         ' both coordinates are required and the length box is not read.
         If rbnAuto1.Checked = True Then
             APflag = 1
-            If txtLeng1.Text = "" Then
+            If IsNumeric(txtLeng1.Text) = False Then
                 If English = True Then
                     MsgBox("There is no Approach point Length.", MsgBoxStyle.OkOnly, "Error!")
                 Else
@@ -134,7 +145,7 @@ Partial Public Class FormProfileR
             End If
         Else
             APflag = 0
-            If txtX1.Text = "" Or txtY1.Text = "" Then
+            If IsNumeric(txtX1.Text) = False Or IsNumeric(txtY1.Text) = False Then
                 If English = True Then
                     MsgBox("There is no Approach coordinate.", MsgBoxStyle.OkOnly, "Error!")
                 Else
@@ -151,7 +162,7 @@ Partial Public Class FormProfileR
         ' cutter radius, with an equal value refused.
         If rbnArc1.Checked = True Then
             ARCflag1 = 1
-            If txtR1.Text = "" Then
+            If IsNumeric(txtR1.Text) = False Then
                 If English = True Then
                     MsgBox("There is no Approach radius.", MsgBoxStyle.OkOnly, "Error!")
                 Else
@@ -176,7 +187,7 @@ Partial Public Class FormProfileR
         ' Escape checks follow the same rules as approach, using the second set of fields.
         If rbnAuto2.Checked = True Then
             ESflag = 1
-            If txtLeng2.Text = "" Then
+            If IsNumeric(txtLeng2.Text) = False Then
                 If English = True Then
                     MsgBox("There is no Escape point Length.", MsgBoxStyle.OkOnly, "Error!")
                 Else
@@ -196,7 +207,7 @@ Partial Public Class FormProfileR
             End If
         Else
             ESflag = 0
-            If txtX2.Text = "" Or txtY2.Text = "" Then
+            If IsNumeric(txtX2.Text) = False Or IsNumeric(txtY2.Text) = False Then
                 If English = True Then
                     MsgBox("There is no Escape coordinate.", MsgBoxStyle.OkOnly, "Error!")
                 Else
@@ -211,7 +222,7 @@ Partial Public Class FormProfileR
 
         If rbnArc2.Checked = True Then
             ARCflag2 = 1
-            If txtR2.Text = "" Then
+            If IsNumeric(txtR2.Text) = False Then
                 If English = True Then
                     MsgBox("There is no Escape radius.", MsgBoxStyle.OkOnly, "Error!")
                 Else

@@ -36,12 +36,22 @@ Partial Public Class FormProfileR
             If txtXV = "" And txtYV = "" And txtBX = "" And txtBY = "" And txtAng = "" Then
                 Exit For
             End If
+            ' A filled cell must hold a number before it is converted below.
+            For Each cell As String In {txtXV, txtYV, txtCorner, txtBX, txtBY, txtAng, txtBXV, txtBYV, txtAng2}
+                If cell <> "" And IsNumeric(cell) = False Then
+                    If English = True Then
+                        MsgBox("There is a value that is not a number.", MsgBoxStyle.OkOnly, "Error!")
+                    Else
+                        MsgBox("数値でないデータがあります。", MsgBoxStyle.OkOnly, "エラー！")
+                    End If
+                    Return False
+                End If
+            Next
 
             If txtCorner = "" Then
                 prov = 0
             Else
-                ' This is an implicit conversion, so non-numeric text throws an exception instead
-                ' of giving a False return.
+                ' This is an implicit conversion; non-numeric text was refused above.
                 prov = txtCorner
             End If
 
@@ -187,8 +197,9 @@ Partial Public Class FormProfileR
                         ' from the base.
                         B2ang2 = txtAng2
                         B2ang = B2ang2 * Math.PI / 180
-                        ' The two angles are compared in degrees, as entered.
-                        If Math.Abs(cang - B2ang2) < 1 Then
+                        ' The two angles are compared in degrees as directions, so 0 and 180 are the
+                        ' same line.
+                        If Math.Abs(Math.IEEERemainder(cang - B2ang2, 180)) < 1 Then
                             If CommonModule.English Then
                                 MsgBox("Difference of Angle1 and Angle2 is less than 1 degree.", MsgBoxStyle.OkOnly, "Error!")
                             Else

@@ -187,6 +187,9 @@ Partial Public Class FormProfileR
                                     ' Only when Arc3Line succeeds is point i+1 skipped, since the
                                     ' arc covers its corner.
                                     i = i + 1
+                                Else
+                                    ' No arc fits the three lines, so the point is cut as a sharp corner.
+                                    swr.WriteLine("G01X" & Format(Xvv(i), "0.000") & "Y" & Format(Yvv(i), "0.000"))
                                 End If
                             Else
                                 ' An unpaired negative value is cut as a sharp corner.
@@ -322,6 +325,9 @@ Partial Public Class FormProfileR
                                     swc.WriteLine("G02X" & Format(ArcA.Ept.X, "0.000") & "Y" & Format(ArcA.Ept.Y, "0.000") & "I" & Format(ArcA.Cpt.X - ArcA.Spt.X, "0.000") & "J" & Format(ArcA.Cpt.Y - ArcA.Spt.Y, "0.000"))
                                 End If
                                 i = i + 1
+                            Else
+                                ' No arc fits the three lines, so the point is cut as a sharp corner.
+                                swc.WriteLine("G01X" & Format(Xvv(i), "0.000") & "Y" & Format(Yvv(i), "0.000"))
                             End If
                         Else
                             swc.WriteLine("G01X" & Format(Xvv(i), "0.000") & "Y" & Format(Yvv(i), "0.000"))
@@ -357,6 +363,9 @@ Partial Public Class FormProfileR
 
         Catch ex As Exception
             MsgBox(ex.Message)
+            ' A program file left open by the error is closed, so it can be written again.
+            If swr IsNot Nothing Then swr.Close()
+            If swc IsNot Nothing Then swc.Close()
             Exit Sub
         End Try
     End Sub
@@ -459,10 +468,10 @@ Partial Public Class FormProfileR
                 txtBYV = CStr(DataGridView1.Item(8, H).Value)
                 txtAng2 = CStr(DataGridView1.Item(9, H).Value)
                 txtTYPE = CStr(DataGridView1.Item(10, H).Value)
-                ' Rows are saved only up to the first one whose X, Y, BX, BY and Ang cells are all
-                ' empty. Every row after it is dropped.
+                ' A row whose X, Y, BX, BY and Ang cells are all empty is not saved. Every row
+                ' after it is.
                 If txtXV = "" And txtYV = "" And txtBX = "" And txtBY = "" And txtAng = "" Then
-                    Exit For
+                    Continue For
                 Else
                     ' Fields are joined with "|", so a "|" typed into a cell shifts the fields
                     ' after it.

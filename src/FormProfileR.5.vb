@@ -19,7 +19,7 @@ Partial Public Class FormProfileR
                 ' Values are taken by position only, one per line, so the lines in EasyProfile.ini
                 ' must stay in exactly this order. Adding or removing a line shifts every value
                 ' after it onto the wrong box or flag.
-                Dim sr As New System.IO.StreamReader(Curdr & "\EasyProfile.ini")
+                Using sr As New System.IO.StreamReader(Curdr & "\EasyProfile.ini")
                 txtDia.Text = sr.ReadLine()        '1行目の内容をテキストボックス1に表示
                 txtD.Text = sr.ReadLine()
                 txtPitch.Text = sr.ReadLine()
@@ -83,12 +83,12 @@ Partial Public Class FormProfileR
                     rbnLine2.Checked = True
                 End If
 
-                sr.Close()
+                End Using
             End If
             ' Each line of the data file fills one grid row. n counts from 0, so this assumes the
             ' grid is still empty at load.
             If File.Exists(Curdr & "\EasyProfileData.ini") Then   'データファイルがある場合
-                Dim sr As New System.IO.StreamReader(Curdr & "\EasyProfileData.ini")
+                Using sr As New System.IO.StreamReader(Curdr & "\EasyProfileData.ini")
                 Dim n As Integer = 0
                 Do
                     str = sr.ReadLine()
@@ -113,7 +113,7 @@ Partial Public Class FormProfileR
 
                     n = n + 1
                 Loop
-                sr.Close()
+                End Using
             End If
             ' The relabeling is inside the Try, so it runs only when both files were read without
             ' error.
@@ -275,7 +275,8 @@ Partial Public Class FormProfileR
             Dim buflen As String    '各行を読み込む一時変数
             Dim itms() As String
             Dim n As Integer
-            n = 0
+            Dim StartRow As Integer = DataGridView1.RowCount - 1
+            n = StartRow
 
             ' DataMode 1 reads the program's own 11-field '|' format. Every other mode is parsed
             ' as NC text.
@@ -348,16 +349,14 @@ Partial Public Class FormProfileR
             Ssr.Close()
 
             If English = True Then
-                ' In NC mode n started at the existing row count, so this number includes rows
-                ' that were already in the grid.
-                MsgBox(n & " lines are read.")
+                MsgBox(n - StartRow & " lines are read.")
             Else
-                MsgBox(n & " 件読み込みました。")
+                MsgBox(n - StartRow & " 件読み込みました。")
             End If
 
         Catch ex As Exception
             MsgBox(ex.Message)
-            Ssr.Close()
+            If Ssr IsNot Nothing Then Ssr.Close()
         End Try
     End Sub
     Private Sub btnClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClear.Click
@@ -510,10 +509,10 @@ Partial Public Class FormProfileR
                 txtAng2 = DataGridView1(9, n).Value
                 txtTYPE = DataGridView1(10, n).Value
 
-                ' Writing stops at the first row whose X, Y, Base X, Base Y and Angle are all
-                ' empty, and no later row is saved. Empty cells hold Nothing, which compares equal
-                ' to "".
-                If txtXV = "" And txtYV = "" And txtBX = "" And txtBY = "" And txtAng = "" Then Exit For
+                ' A row whose X, Y, Base X, Base Y and Angle are all empty, such as an inserted
+                ' row not yet filled in or the blank entry row, is not saved; the rows after it
+                ' are. Empty cells hold Nothing, which compares equal to "".
+                If txtXV = "" And txtYV = "" And txtBX = "" And txtBY = "" And txtAng = "" Then Continue For
                 ' Same 11-field '|' layout that Load and Read parse. A '|' typed inside a cell
                 ' would shift every later field on reload.
                 Ssw.WriteLine(txtNo & "|" & txtXV & "|" & txtYV & "|" & txtCorner _

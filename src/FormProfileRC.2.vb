@@ -22,6 +22,17 @@ Partial Public Class FormProfileRC
             End If
             Return (False)
         End If
+        ' Each of the nine must also read as a number before it is converted below.
+        If IsNumeric(txtZrapid.Text) = False Or IsNumeric(txtZFchange.Text) = False Or IsNumeric(txtHeight.Text) = False Or _
+           IsNumeric(txtDepth.Text) = False Or IsNumeric(txtDia.Text) = False Or IsNumeric(txtD.Text) = False Or _
+           IsNumeric(txtFeed.Text) = False Or IsNumeric(txtSpeed.Text) = False Or IsNumeric(txtPitch.Text) = False Then
+            If English Then
+                MsgBox("There is a value that is not a number.", MsgBoxStyle.OkOnly, "Error!")
+            Else
+                MsgBox("数値でないデータがあります。", MsgBoxStyle.OkOnly, "エラー！")
+            End If
+            Return (False)
+        End If
 
 
         ' CutR is derived only after the diameter passes the check. For example, a diameter of 10
@@ -118,7 +129,7 @@ Partial Public Class FormProfileRC
         ' range checked.
         If rbnAuto1.Checked = True Then
             APflag = 1
-            If txtLeng1.Text = "" Then
+            If IsNumeric(txtLeng1.Text) = False Then
                 If English Then
                     MsgBox("There is no Approach point Length.", MsgBoxStyle.OkOnly, "Error!")
                 Else
@@ -139,7 +150,7 @@ Partial Public Class FormProfileRC
             End If
         Else
             APflag = 0
-            If (txtX1.Text = "") Or (txtY1.Text = "") Then
+            If (IsNumeric(txtX1.Text) = False) Or (IsNumeric(txtY1.Text) = False) Then
                 If English Then
                     MsgBox("There is no Approach coordinate.", MsgBoxStyle.OkOnly, "Error!")
                 Else
@@ -156,7 +167,7 @@ Partial Public Class FormProfileRC
         ' given by coordinates.
         If rbnArc1.Checked = True Then
             ARCflag1 = 1
-            If txtR1.Text = "" Then
+            If IsNumeric(txtR1.Text) = False Then
                 If English Then
                     MsgBox("There is no Approach radius.", MsgBoxStyle.OkOnly, "Error!")
                 Else
@@ -182,7 +193,7 @@ Partial Public Class FormProfileRC
 
         If rbnAuto2.Checked = True Then
             ESflag = 1
-            If txtLeng2.Text = "" Then
+            If IsNumeric(txtLeng2.Text) = False Then
                 If English Then
                     MsgBox("There is no Escape point Length.", MsgBoxStyle.OkOnly, "Error!")
                 Else
@@ -202,7 +213,7 @@ Partial Public Class FormProfileRC
             End If
         Else
             ESflag = 0
-            If (txtX2.Text = "") Or (txtY2.Text = "") Then
+            If (IsNumeric(txtX2.Text) = False) Or (IsNumeric(txtY2.Text) = False) Then
                 If English Then
                     MsgBox("There is no Escape coordinate.", MsgBoxStyle.OkOnly, "Error!")
                 Else
@@ -216,7 +227,7 @@ Partial Public Class FormProfileRC
 
         If rbnArc2.Checked = True Then
             ARCflag2 = 1
-            If txtR2.Text = "" Then
+            If IsNumeric(txtR2.Text) = False Then
                 If English Then
                     MsgBox("There is no Escape radius.", MsgBoxStyle.OkOnly, "Error!")
                 Else

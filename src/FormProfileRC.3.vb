@@ -39,6 +39,17 @@ Partial Public Class FormProfileRC
             ' The first row with no coordinates, base point or angle ends the table. Later rows
             ' are never read.
             If txtXV = "" And txtYV = "" And txtBX = "" And txtBY = "" And txtAng = "" Then Exit For
+            ' A filled cell must hold a number before it is converted below.
+            For Each cell As String In {txtXV, txtYV, txtCorner, txtBX, txtBY, txtAng, txtBXV, txtBYV, txtAng2}
+                If cell <> "" And IsNumeric(cell) = False Then
+                    If English = True Then
+                        MsgBox("There is a value that is not a number.", MsgBoxStyle.OkOnly, "Error!")
+                    Else
+                        MsgBox("数値でないデータがあります。", MsgBoxStyle.OkOnly, "エラー！")
+                    End If
+                    Exit Function
+                End If
+            Next
             ' A blank corner stays 0, which keeps the point out of the corner check below.
             If txtCorner = "" Then
                 Rad = 0 'ver 2.8 add
@@ -52,7 +63,6 @@ Partial Public Class FormProfileRC
 
                 DataGridView1.Item(10, i).Value = 1
                 Num = Num + 1
-                ' CDbl throws on non-numeric text, and nothing here catches it.
                 Xvv(Num) = CDbl(txtXV)
                 Yvv(Num) = CDbl(txtYV)
                 'ver 2.8 code change
@@ -195,7 +205,7 @@ Partial Public Class FormProfileRC
                             Ra2 = Ang2 * Math.PI / 180
                             ' This compares angles in degrees. Lines closer than 1 degree to
                             ' parallel are refused before the intersection.
-                            If Math.Abs(Ang - Ang2) < 1 Then
+                            If Math.Abs(Math.IEEERemainder(Ang - Ang2, 180)) < 1 Then
                                 If English Then
                                     MsgBox("Difference of Angle1 and Angle2 is less than 1 degree.", MsgBoxStyle.OkOnly, "Error!")
                                 Else

@@ -221,6 +221,12 @@ Partial Public Class FormProfileRC
                                     ' Vertex i+1 is skipped because the three-line arc already
                                     ' covers it.
                                     i += 1
+                                Else
+                                    ' No arc fits the three lines, so the corner is cut sharp on the offsets.
+                                    L18 = L2.Para(1, R)
+                                    pt14 = L17.EP
+                                    L17.Intsec(L18, pt14, h, P, Q)
+                                    swr.WriteLine("G01X" & Format(pt14.X, "0.000") & "Y" & Format(pt14.Y, "0.000"))
                                 End If
                             Else
                                 ' A negative Rvv with no matching neighbour is cut as a sharp
@@ -349,6 +355,12 @@ Partial Public Class FormProfileRC
                                     End If
                                 End If
                                 i += 1
+                            Else
+                                ' No arc fits the three lines, so the corner is cut sharp on the offsets.
+                                L18 = L2.Para(1, R)
+                                pt14 = L17.EP
+                                L17.Intsec(L18, pt14, h, P, Q)
+                                swc.WriteLine("G01X" & Format(pt14.X, "0.000") & "Y" & Format(pt14.Y, "0.000"))
                             End If
                         Else
                             pt14 = L17.EP
@@ -378,6 +390,9 @@ Partial Public Class FormProfileRC
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+            ' A program file left open by the error is closed, so it can be written again.
+            If swr IsNot Nothing Then swr.Close()
+            If swc IsNot Nothing Then swc.Close()
         End Try
     End Sub
 

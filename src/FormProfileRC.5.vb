@@ -76,11 +76,10 @@ Partial Public Class FormProfileRC
                 txtBYV = DataGridView1.Item(8, j).Value
                 txtAng2 = DataGridView1.Item(9, j).Value
                 txtTYPE = DataGridView1.Item(10, j).Value
-                ' Saving stops at the first row whose X, Y, Base X, Base Y and Angle are all
-                ' blank, so rows below a blank row are never written. Corner, Sub X/Y, Angle2 and
-                ' Type alone do not keep a row.
+                ' A row whose X, Y, Base X, Base Y and Angle are all blank is not written; the
+                ' rows below it are. Corner, Sub X/Y, Angle2 and Type alone do not keep a row.
                 If txtXV = "" And txtYV = "" And txtBX = "" And txtBY = "" And txtAng = "" Then
-                    Exit For
+                    Continue For
                 End If
                 sw2.WriteLine(txtNo & "|" & txtXV & "|" & txtYV & "|" & txtCorner & "|" & txtBX & "|" & txtBY & "|" & txtAng & "|" & txtBXV & "|" & txtBYV & "|" & txtAng2 & "|" & txtTYPE)
             Next
@@ -104,7 +103,7 @@ Partial Public Class FormProfileRC
             ' With no settings file, the controls keep their designer values and no option flags
             ' are set.
             If System.IO.File.Exists(Curdr & "\EasyProfileC.ini") Then
-                Dim sr As New StreamReader(Curdr & "\EasyProfileC.ini")
+                Using sr As New StreamReader(Curdr & "\EasyProfileC.ini")
                 txtDia.Text = sr.ReadLine
                 txtD.Text = sr.ReadLine
                 txtPitch.Text = sr.ReadLine
@@ -164,13 +163,13 @@ Partial Public Class FormProfileRC
                 Else
                     rbnLine2.Checked = True
                 End If
-                sr.Close()
+                End Using
             End If
 
             ' Rows are added one per line starting at index 0, which assumes the grid is empty
             ' when the form loads.
             If System.IO.File.Exists(Curdr & "\EasyProfileData.ini") Then
-                Dim sr As New StreamReader(Curdr & "\EasyProfileData.ini")
+                Using sr As New StreamReader(Curdr & "\EasyProfileData.ini")
                 i = 0
                 While True
                     Dim str2 As String
@@ -196,7 +195,7 @@ Partial Public Class FormProfileRC
                     DataGridView1.Item(10, i).Value = strArray(10)
                     i = i + 1
                 End While
-                sr.Close()
+                End Using
             End If
             ' Only the English mode relabels controls; otherwise the designer texts stay. Column
             ' headers 0 to 2 are not changed.
@@ -343,7 +342,8 @@ Partial Public Class FormProfileRC
             Dim FN As String = OpenFileDialog1.FileName
             Ssr = New StreamReader(FN)
             Dim str As String
-            Dim i As Integer = 0
+            Dim StartRow As Integer = DataGridView1.RowCount - 1
+            Dim i As Integer = StartRow
 
             ' DataMode 1 reads the same "|"-separated eleven-field format that Write Data and the
             ' closing handler produce.
@@ -413,10 +413,9 @@ Partial Public Class FormProfileRC
             End If
             Ssr.Close()
             If English Then
-                ' In the pipe-format branch, i equals the number of lines read.
-                MsgBox(CStr(i) & " lines are read.")
+                MsgBox(CStr(i - StartRow) & " lines are read.")
             Else
-                MsgBox(CStr(i) & " 件読み込みました。")
+                MsgBox(CStr(i - StartRow) & " 件読み込みました。")
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -578,7 +577,7 @@ Partial Public Class FormProfileRC
                 txtAng2 = DataGridView1.Item(9, i).Value
                 txtTYPE = DataGridView1.Item(10, i).Value
                 If txtXV = "" And txtYV = "" And txtBX = "" And txtBY = "" And txtAng = "" Then
-                    Exit For
+                    Continue For
                 End If
                 sw.WriteLine(txtNo & "|" & txtXV & "|" & txtYV & "|" & txtCorner & "|" & txtBX & "|" & txtBY & "|" & txtAng & "|" & txtBXV & "|" & txtBYV & "|" & txtAng2 & "|" & txtTYPE)
             Next

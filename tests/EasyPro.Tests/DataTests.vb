@@ -151,7 +151,7 @@ Public Class DataTests
         g.Close()
     End Sub
 
-    ''' <summary>Write Data saves the grid rows up to the blank entry row, fields joined by "|".</summary>
+    ''' <summary>Write Data saves the grid rows, fields joined by "|"; a blank inserted row is left out, not the rows below it.</summary>
     <Theory>
     <InlineData(GetType(FormProfileR))>
     <InlineData(GetType(FormProfileF))>
@@ -160,13 +160,13 @@ Public Class DataTests
     Public Sub WriteDataSavesTheGrid(ByVal t As Type)
         Dim path As String = IO.Path.Combine(Ui.TempDir(), "grid.dat")
         Dim f As Form = Open(t)
-        AddRows(f, {"1", "10", "20", "5", "", "", "", "", "", "", "1"}, {"2", "", "", "", "0", "0", "45", "3", "", "", "7"})
+        AddRows(f, {"1", "10", "20", "5", "", "", "", "", "", "", "1"}, {"0"}, {"2", "", "", "", "0", "0", "45", "3", "", "", "7"})
         Assert.Empty(Ui.Run(Sub() Click(f, "btnWrite"), Sub(w) Answer(Dialog(f, "SaveFileDialog1"), path)))
         Assert.Equal({"1|10|20|5|||||||1", "2||||0|0|45|3|||7"}, File.ReadAllLines(path))
         f.Close()
     End Sub
 
-    ''' <summary>Read Data with 簡易輪郭データ fills the grid from a Write Data file and reports the count.</summary>
+    ''' <summary>Read Data with 簡易輪郭データ adds the rows of a Write Data file after the grid's rows and reports the count.</summary>
     <Theory>
     <InlineData(GetType(FormProfileR))>
     <InlineData(GetType(FormProfileF))>
@@ -176,10 +176,12 @@ Public Class DataTests
         Dim path As String = IO.Path.Combine(Ui.TempDir(), "grid.dat")
         File.WriteAllLines(path, {"1|10|20|5|||||||1", "2||||0|0|45|3|||7"})
         Dim f As Form = Open(t)
+        AddRows(f, {"1", "1", "2"})
         Assert.Equal({"2 件読み込みました。"}, Read(f, "rbnData", 1, path))
-        Assert.Equal(3, Grid(f).RowCount)
-        Assert.Equal("1|10|20|5|||||||1", RowText(f, 0))
-        Assert.Equal("2||||0|0|45|3|||7", RowText(f, 1))
+        Assert.Equal(4, Grid(f).RowCount)
+        Assert.Equal("1|1|2||||||||", RowText(f, 0))
+        Assert.Equal("1|10|20|5|||||||1", RowText(f, 1))
+        Assert.Equal("2||||0|0|45|3|||7", RowText(f, 2))
         f.Close()
     End Sub
 
@@ -197,7 +199,7 @@ Public Class DataTests
         File.WriteAllLines(path, {"%", "(EASY PROFILE)", "G90G92X0Y0Z50.", "G00X10000Y-5000", "G01Z-3.", "X20.5", "G03X30Y-5.I5.J0", "M02", "%"})
         Dim f As Form = Open(t)
         AddRows(f, {"1", "1", "2"})
-        Assert.Equal({"4 件読み込みました。"}, Read(f, "rbnNC", 2, path))
+        Assert.Equal({"3 件読み込みました。"}, Read(f, "rbnNC", 2, path))
         Assert.Equal(5, Grid(f).RowCount)
         Dim want(,) As Double = {{1, 2}, {10, -5}, {20.5, -5}, {0.03, -5}}
         For i As Integer = 0 To 3

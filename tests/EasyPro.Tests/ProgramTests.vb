@@ -201,6 +201,25 @@ Public Class ProgramTests
         Next
     End Sub
 
+    ''' <summary>A pair of equal negative R on corners that turn opposite ways fits no arc: both are cut sharp.</summary>
+    <Theory>
+    <InlineData("R", "G01X50.000Y0.000", "G01X50.000Y30.000")>
+    <InlineData("F", "G01X50.000Y0.000", "G01X50.000Y30.000")>
+    <InlineData("RC", "G01X44.000Y6.000", "G01X44.000Y36.000")>
+    <InlineData("FC", "G01X44.000Y6.000", "G01X44.000Y36.000")>
+    Public Sub A_three_line_pair_without_an_arc_keeps_both_corners(ByVal kind As String, ByVal first As String, ByVal second As String)
+        Open(kind)
+        Check("rbnCood1", "rbnLine1", "rbnCood2", "rbnLine2")
+        Grid.Rows.Clear()
+        Grid.Rows.Add("", "0", "0")
+        Grid.Rows.Add("", "50", "0", "-5")
+        Grid.Rows.Add("", "50", "30", "-5")
+        Grid.Rows.Add("", "80", "30")
+        Press("btnExe")
+        HasBlock(Nc("a.nc"), first, second)
+        HasBlock(Nc("c.nc"), first, second)
+    End Sub
+
     <Fact>
     Public Sub A_single_line_on_the_tool_centre_screens_ends_on_its_offset()
         For Each kind As String In {"RC", "FC"}
@@ -245,6 +264,24 @@ Public Class ProgramTests
         Check("rbnArc2")
         Assert.Equal({"エスケープ半径が工具半径より短いです。"}, Press("btnExe"))
         Assert.Empty(Directory.GetFiles(dir))
+    End Sub
+
+    ''' <summary>Text that is not a number, in a box or a grid cell, gets a message where the figure is shown.</summary>
+    <Theory>
+    <InlineData("R")>
+    <InlineData("F")>
+    <InlineData("RC")>
+    <InlineData("FC")>
+    Public Sub Non_numeric_entries_give_a_message(ByVal kind As String)
+        Open(kind)
+        Check("rbnAuto1")
+        Fill("txtFeed", "5OO")
+        Assert.Equal({"数値でないデータがあります。"}, Press("btnDisp"))
+        Fill("txtFeed", "500", "txtLeng1", "2O")
+        Assert.Equal({"アプローチ点の長さがありません。"}, Press("btnDisp"))
+        Fill("txtLeng1", "20")
+        Grid.Item(3, 1).Value = "8a"
+        Assert.Equal({"数値でないデータがあります。"}, Press("btnDisp"))
     End Sub
 
     <Fact>
