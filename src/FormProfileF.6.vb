@@ -240,11 +240,11 @@ Partial Public Class FormProfileF
                 txtAng2 = DataGridView1(9, i).Value
                 txtTYPE = DataGridView1(10, i).Value
 
-                ' An empty cell gives Nothing, which equals "" in Visual Basic. The first row with
-                ' no XV, YV, BX, BY and Ang ends the backup. This skips the blank new row, and any
-                ' rows after it are also left out.
+                ' An empty cell gives Nothing, which equals "" in Visual Basic. A row with no XV,
+                ' YV, BX, BY and Ang is left out of the backup. This skips the blank new row, and
+                ' the rows after any blank row are still kept.
                 If txtXV = "" And txtYV = "" And txtBX = "" And txtBY = "" And txtAng = "" Then
-                    Exit For
+                    Continue For
                 Else
                     Writer.WriteLine(txtNo & "|" & txtXV & "|" & txtYV & "|" & txtCorner & "|" & txtBX & "|" & txtBY & "|" & txtAng & "|" & txtBXV & "|" & txtBYV & "|" & txtAng2 & "|" & txtTYPE)
                 End If
@@ -312,7 +312,7 @@ Partial Public Class FormProfileF
 
         Catch ex As Exception
             MsgBox(ex.Message)
-            Ssr.Close()
+            If Ssr IsNot Nothing Then Ssr.Close()
         End Try
 
     End Sub

@@ -214,11 +214,11 @@ Partial Public Class FormProfileFC
                 txtAng2 = DataGridView1.Item(9, i).Value
 
                 txtTYPE = DataGridView1.Item(10, i).Value
-                ' Stops at the first row whose X, Y, BX, BY and Ang are all empty. An empty cell
-                ' gives Nothing, which VB treats as equal to "", so the blank new-entry row ends
-                ' the file and rows after any blank row are not saved.
+                ' Skips a row whose X, Y, BX, BY and Ang are all empty. An empty cell gives
+                ' Nothing, which VB treats as equal to "", so the blank new-entry row is not
+                ' saved, while rows after any blank row are.
                 If txtXV = "" And txtYV = "" And txtBX = "" And txtBY = "" And txtAng = "" Then
-                    Exit For
+                    Continue For
                 End If
                 ' Eleven fields joined by "|". The restore step splits on the same character and
                 ' reads fields 0 to 10, so a cell containing "|" shifts the fields. A line with
@@ -287,7 +287,7 @@ Partial Public Class FormProfileFC
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
-            Ssr.Close() 'ファイルを閉じる
+            If Ssr IsNot Nothing Then Ssr.Close() 'ファイルを閉じる
             Exit Sub
         End Try
     End Sub

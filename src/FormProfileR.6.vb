@@ -270,9 +270,9 @@ Partial Public Class FormProfileR
                 txtAng2 = DataGridView1.Item(9, i).Value
                 txtTYPE = DataGridView1.Item(10, i).Value
 
-                ' A Nothing cell compares equal to "" in VB, so an empty row matches here. Saving
-                ' stops at the first such row, and rows after it are not kept.
-                If txtXV = "" And txtYV = "" And txtBX = "" And txtBY = "" And txtAng = "" Then Exit For
+                ' A Nothing cell compares equal to "" in VB, so an empty row matches here. Such a
+                ' row is not saved, and rows after it are kept.
+                If txtXV = "" And txtYV = "" And txtBX = "" And txtBY = "" And txtAng = "" Then Continue For
 
                 swBack.WriteLine(txtNo & "|" & txtXV & "|" & txtYV & "|" & txtCorner & "|" & txtBX & "|" & txtBY & "|" & txtAng & "|" & txtBXV & "|" & txtBYV & "|" & txtAng2 & "|" & txtTYPE)
 
@@ -351,7 +351,7 @@ Partial Public Class FormProfileR
         Catch ex As Exception
             MsgBox(ex.Message)
 
-            Ssr.Close()
+            If Ssr IsNot Nothing Then Ssr.Close()
         End Try
 
     End Sub

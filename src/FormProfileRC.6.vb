@@ -176,9 +176,9 @@ Partial Public Class FormProfileRC
                 txtBYV = CStr(DataGridView1.Item(8, i).Value)
                 txtAng2 = CStr(DataGridView1.Item(9, i).Value)
                 txtTYPE = CStr(DataGridView1.Item(10, i).Value)
-                ' Saving stops at the first row whose X, Y, BX, BY and angle cells are all empty,
-                ' so rows after such a row are not backed up.
-                If txtXV = "" And txtYV = "" And txtBX = "" And txtBY = "" And txtAng = "" Then Exit For
+                ' A row whose X, Y, BX, BY and angle cells are all empty is not backed up; the rows
+                ' after it are.
+                If txtXV = "" And txtYV = "" And txtBX = "" And txtBY = "" And txtAng = "" Then Continue For
                 ' The fields follow grid column order; restore splits on the same separator and
                 ' reads them back by position, so both must change together.
                 writer.WriteLine(txtNo + "|" + txtXV + "|" + txtYV + "|" + txtCorner + "|" + txtBX + "|" + txtBY + "|" + txtAng + "|" + txtBXV + "|" + txtBYV + "|" + txtAng2 + "|" + txtTYPE)
@@ -238,7 +238,7 @@ Partial Public Class FormProfileRC
 
         Catch ex As System.Exception
             MsgBox(ex.Message)
-            Ssr.Close()
+            If Ssr IsNot Nothing Then Ssr.Close()
         End Try
     End Sub
 End Class
