@@ -57,7 +57,7 @@ Public Class DialogData
         Curdr = Application.StartupPath
         Try
             If Exists(Curdr + "\DataStat.ini") Then
-                Dim sr As New StreamReader(Curdr + "\DataStat.ini")
+                Using sr As New StreamReader(Curdr + "\DataStat.ini")
                 DataMode = CInt(sr.ReadLine)
                 DataUnit = CInt(sr.ReadLine)
                 ' Any code other than 1 or 2 selects the third button. Without the file no button
@@ -76,7 +76,7 @@ Public Class DialogData
                 Else
                     rbnUnit100.Checked = True
                 End If
-                sr.Close()
+                End Using
             End If
             ' Reached only when the file is absent or was read without error; otherwise the
             ' Japanese labels stay.

@@ -68,6 +68,7 @@ Public Class FormGraphCircle
     Private Sub ToolDisplay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolDisplay.Click
         grp = PictureBox1.CreateGraphics()
         CirclePlot(1)
+        grp.Dispose()
     End Sub
 
     '   表示方向の切替（FormGraphFigure と同じ回転）
@@ -103,6 +104,7 @@ Public Class FormGraphCircle
         rot3dp(ia, angL)
         grp = PictureBox1.CreateGraphics()
         CirclePlot(1)
+        grp.Dispose()
     End Sub
 
     '   カーライン・センターライン・座標系の表示／非表示
@@ -113,6 +115,7 @@ Public Class FormGraphCircle
         ixyz = ToolBtnAxis.Checked
         grp = PictureBox1.CreateGraphics()
         CirclePlot(0)
+        grp.Dispose()
     End Sub
 
     Private Sub PictureBox1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox1.Paint

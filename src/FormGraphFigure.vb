@@ -76,6 +76,7 @@ Public Class FormGraphFigure
 
         grp = PictureBox1.CreateGraphics()
         CirclePlot(0)
+        grp.Dispose()
 
     End Sub
     Private Sub CirclePlot(ByVal reset As Integer)
@@ -129,9 +130,9 @@ Public Class FormGraphFigure
 #Region " Figure() "
     ''' <summary>
     ''' Draws the contour as a polyline, then the corner arcs. A positive Rvv(i) is an arc of that
-    ''' radius between the two segments meeting at vertex i. A negative Rvv repeated at i and i+1 is
-    ''' an arc tangent to three segments. Arcs are red where the radius is below CutR + Nokoshi,
-    ''' else cyan.
+    ''' radius between the two segments meeting at vertex i. A negative Rvv repeated at i and i+1,
+    ''' with a point i+2 after them, is an arc tangent to three segments. Arcs are red where the
+    ''' radius is below CutR + Nokoshi, else cyan.
     ''' </summary>
     Private Sub Figure()
         Dim i As Integer
@@ -231,7 +232,7 @@ Public Class FormGraphFigure
                 End If
 
             ElseIf Rvv(i) < 0 Then
-                If Rvv(i) = Rvv(i + 1) Then
+                If Rvv(i) = Rvv(i + 1) And i + 1 < Num Then
                     l1 = New Line(Xvv(i - 1), Yvv(i - 1), Xvv(i), Yvv(i))
                     l2 = New Line(Xvv(i), Yvv(i), Xvv(i + 1), Yvv(i + 1))
                     l3 = New Line(Xvv(i + 1), Yvv(i + 1), Xvv(i + 2), Yvv(i + 2))
@@ -317,6 +318,7 @@ Public Class FormGraphFigure
         rot3dp(ia, angL)
         grp = PictureBox1.CreateGraphics()
         CirclePlot(1)
+        grp.Dispose()
     End Sub
     Private Sub ToolXZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolXZ.Click
         type = 2
@@ -327,6 +329,7 @@ Public Class FormGraphFigure
         rot3dp(ia, angL)
         grp = PictureBox1.CreateGraphics()
         CirclePlot(1)
+        grp.Dispose()
     End Sub
 
     Private Sub ToolYZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolYZ.Click
@@ -339,6 +342,7 @@ Public Class FormGraphFigure
         rot3dp(ia, angL)
         grp = PictureBox1.CreateGraphics()
         CirclePlot(1)
+        grp.Dispose()
     End Sub
     Private Sub ToolView1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolView1.Click
         type = 1
@@ -350,6 +354,7 @@ Public Class FormGraphFigure
         rot3dp(ia, angL)
         grp = PictureBox1.CreateGraphics()
         CirclePlot(1)
+        grp.Dispose()
     End Sub
 
     Private Sub ToolView1a_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolView1a.Click
@@ -362,6 +367,7 @@ Public Class FormGraphFigure
         rot3dp(ia, angL)
         grp = PictureBox1.CreateGraphics()
         CirclePlot(1)
+        grp.Dispose()
     End Sub
     Private Sub ToolView2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolView2.Click
         type = 1
@@ -375,6 +381,7 @@ Public Class FormGraphFigure
         rot3dp(ia, angL)
         grp = PictureBox1.CreateGraphics()
         CirclePlot(1)
+        grp.Dispose()
     End Sub
     Private Sub ToolView3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolView3.Click
         type = 1
@@ -386,6 +393,7 @@ Public Class FormGraphFigure
         rot3dp(ia, angL)
         grp = PictureBox1.CreateGraphics()
         CirclePlot(1)
+        grp.Dispose()
     End Sub
     Private Sub ToolView3a_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolView3a.Click
         type = 1
@@ -397,6 +405,7 @@ Public Class FormGraphFigure
         rot3dp(ia, angL)
         grp = PictureBox1.CreateGraphics()
         CirclePlot(1)
+        grp.Dispose()
     End Sub
     Private Sub ToolView4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolView4.Click
         type = 1
@@ -408,6 +417,7 @@ Public Class FormGraphFigure
         rot3dp(ia, angL)
         grp = PictureBox1.CreateGraphics()
         CirclePlot(1)
+        grp.Dispose()
     End Sub
 
 #End Region
@@ -425,6 +435,7 @@ Public Class FormGraphFigure
         End If
         grp = PictureBox1.CreateGraphics()
         CirclePlot(0)
+        grp.Dispose()
     End Sub
 #End Region
 
@@ -442,6 +453,7 @@ Public Class FormGraphFigure
         End If
         grp = PictureBox1.CreateGraphics()
         CirclePlot(0)
+        grp.Dispose()
     End Sub
 #End Region
 
@@ -457,6 +469,7 @@ Public Class FormGraphFigure
         End If
         grp = PictureBox1.CreateGraphics()
         CirclePlot(0)
+        grp.Dispose()
     End Sub
 #End Region
 
@@ -470,6 +483,7 @@ Public Class FormGraphFigure
         End If
         grp = PictureBox1.CreateGraphics()
         CirclePlot(0)
+        grp.Dispose()
     End Sub
 #End Region
 
@@ -493,6 +507,7 @@ Public Class FormGraphFigure
         ' マウスのダウン位置を保存する
         Dim ctl As Control = CType(sender, Control)
         startPoint = ctl.PointToScreen(New Point(e.X, e.Y))
+        endPoint = New Point(0, 0)
     End Sub
 
     Private Sub PictureBox1_MouseMove(ByVal sender _
@@ -538,8 +553,8 @@ Public Class FormGraphFigure
             'バックカラーをBurlyWoodに変更する
             '初期化
             theRectangle = New Rectangle(0, 0, 0, 0)
-            ' A (0,0) start or end point means no frame was dragged; both are set back to (0,0)
-            ' after each completed zoom.
+            ' A (0,0) start or end point means no frame was dragged; the end point is set back to
+            ' (0,0) at each press, and both after each completed zoom.
             If startPoint.X = 0 And startPoint.Y = 0 Then
                 Exit Sub
             End If
@@ -599,6 +614,7 @@ Public Class FormGraphFigure
 
             grp = PictureBox1.CreateGraphics()
             CirclePlot(0)
+            grp.Dispose()
 
             startPoint = New Point(0, 0)
             endPoint = New Point(0, 0)

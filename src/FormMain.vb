@@ -36,7 +36,9 @@ Public Class FormMain
         objMutex = New Threading.Mutex(False, "EasyPro")
         If (objMutex.WaitOne(0, False) = False) Then
             '   既存プロセスの存在を示すメッセージを表示し
-            If English Then
+            ' Language.ini is read only further down, so its first line is looked at here.
+            If File.Exists(Application.StartupPath & "\Language.ini") AndAlso _
+                File.ReadLines(Application.StartupPath & "\Language.ini").FirstOrDefault() = "ENGLISH" Then
                 MessageBox.Show("Already Program has started!")
             Else
                 MessageBox.Show("すでにアプリケーションが起動しています。")

@@ -40,6 +40,7 @@ Public Class FormNCdisp
         If AddFiles() > 0 Then
             grp = PictureBox1.CreateGraphics()
             CirclePlot(1)
+            grp.Dispose()
         End If
     End Sub
 End Class
