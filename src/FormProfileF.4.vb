@@ -195,8 +195,8 @@ Partial Public Class FormProfileF
                         ElseIf Rvv(flag) < 0 Then
                             ' A negative value counts only when the next row holds the same value.
                             ' That pair becomes one arc through three segments, which reads rows
-                            ' up to flag + 2.
-                            If Rvv(flag) = Rvv(flag + 1) Then
+                            ' up to flag + 2, so the pair must come before the last row.
+                            If Rvv(flag) = Rvv(flag + 1) And flag + 1 < Num Then
                                 Ln1 = New Line(Xvv(flag - 1), Yvv(flag - 1), Xvv(flag), Yvv(flag))
                                 Ln4 = New Line(Xvv(flag), Yvv(flag), Xvv(flag + 1), Yvv(flag + 1))
                                 ln1cE = New Line(Xvv(flag + 1), Yvv(flag + 1), Xvv(flag + 2), Yvv(flag + 2))
@@ -338,7 +338,7 @@ Partial Public Class FormProfileF
                                     "I" & Format(PP1.X - Pc.X, "0.000") & "J" & Format(PP1.Y - Pc.Y, "0.000"))
 
                     ElseIf Rvv(flag) < 0 Then
-                        If Rvv(flag) = Rvv(flag + 1) Then
+                        If Rvv(flag) = Rvv(flag + 1) And flag + 1 < Num Then
                             Ln1 = New Line(Xvv(flag - 1), Yvv(flag - 1), Xvv(flag), Yvv(flag))
                             Ln4 = New Line(Xvv(flag), Yvv(flag), Xvv(flag + 1), Yvv(flag + 1))
                             ln1cE = New Line(Xvv(flag + 1), Yvv(flag + 1), Xvv(flag + 2), Yvv(flag + 2))

@@ -217,10 +217,10 @@ Partial Public Class FormProfileFC
 
                         ElseIf Rvv(j) < 0 Then
 
-                            ' Two consecutive vertices with the same negative value form one arc
-                            ' tangent to three lines. L4 is replaced by the offset of the third
+                            ' Two consecutive vertices with the same negative value, before the last
+                            ' one, form one arc tangent to three lines. L4 is replaced by the offset of the third
                             ' line, so the arc end and P3 come from that line.
-                            If Rvv(j) = Rvv(j + 1) Then
+                            If Rvv(j) = Rvv(j + 1) And j + 1 < Num Then
                                 L7 = New Line(Xvv(j + 1), Yvv(j + 1), Xvv(j + 2), Yvv(j + 2))
                                 L4 = L7.Para(1, kyori)
 
@@ -385,7 +385,7 @@ Partial Public Class FormProfileFC
 
 
                     ElseIf Rvv(j) < 0 Then
-                        If Rvv(j) = Rvv(j + 1) Then
+                        If Rvv(j) = Rvv(j + 1) And j + 1 < Num Then
                             L7 = New Line(Xvv(j + 1), Yvv(j + 1), Xvv(j + 2), Yvv(j + 2))
                             L4 = L7.Para(1, kyori)
 

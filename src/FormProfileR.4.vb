@@ -172,8 +172,8 @@ Partial Public Class FormProfileR
                         ElseIf Rvv(i) < 0 Then
                             ' Equal negative values on points i and i+1 make Arc3Line build one
                             ' arc from the three segments through points i-1 to i+2. This reads
-                            ' point i+2.
-                            If Rvv(i) = Rvv(i + 1) Then
+                            ' point i+2, so the pair must come before the last point.
+                            If Rvv(i) = Rvv(i + 1) And i + 1 < Num Then
                                 LW1 = New Line(Xvv(i - 1), Yvv(i - 1), Xvv(i), Yvv(i))
                                 LineA = New Line(Xvv(i), Yvv(i), Xvv(i + 1), Yvv(i + 1))
                                 LW2 = New Line(Xvv(i + 1), Yvv(i + 1), Xvv(i + 2), Yvv(i + 2))
@@ -313,7 +313,7 @@ Partial Public Class FormProfileR
                             swc.WriteLine(strDesc & Format(CPB.X, "0.000") & "Y" & Format(CPB.Y, "0.000") & "I" & Format(CPA.X - CPC.X, "0.000") & "J" & Format(CPA.Y - CPC.Y, "0.000"))
                         End If
                     ElseIf Rvv(i) < 0 Then
-                        If Rvv(i) = Rvv(i + 1) Then
+                        If Rvv(i) = Rvv(i + 1) And i + 1 < Num Then
                             LW1 = New Line(Xvv(i - 1), Yvv(i - 1), Xvv(i), Yvv(i))
                             LineA = New Line(Xvv(i), Yvv(i), Xvv(i + 1), Yvv(i + 1))
                             LW2 = New Line(Xvv(i + 1), Yvv(i + 1), Xvv(i + 2), Yvv(i + 2))

@@ -199,7 +199,7 @@ Partial Public Class FormProfileRC
                                 End If
                             End If
                         ElseIf Rvv(i) < 0 Then
-                            If Rvv(i) = Rvv(i + 1) Then
+                            If Rvv(i) = Rvv(i + 1) And i + 1 < Num Then
                                 L3 = New Line(Xvv(i + 1), Yvv(i + 1), Xvv(i + 2), Yvv(i + 2))
                                 L18 = L3.Para(1, R)
                                 ' Two neighbouring vertices with the same negative Rvv mark one
@@ -339,7 +339,7 @@ Partial Public Class FormProfileRC
                             If N > 0.001 Then swc.WriteLine(AA & Format(pt16.X, "0.000") & "Y" & Format(pt16.Y, "0.000") & "I" & Format(pt14.X - pt15.X, "0.000") & "J" & Format(pt14.Y - pt15.Y, "0.000"))
                         End If
                     ElseIf Rvv(i) < 0 Then
-                        If Rvv(i) = Rvv(i + 1) Then
+                        If Rvv(i) = Rvv(i + 1) And i + 1 < Num Then
                             L3 = New Line(Xvv(i + 1), Yvv(i + 1), Xvv(i + 2), Yvv(i + 2))
                             L18 = L3.Para(1, R)
                             If L1.Arc3Line(L2, L3, A11) Then

@@ -220,6 +220,20 @@ Public Class ProgramTests
         HasBlock(Nc("c.nc"), first, second)
     End Sub
 
+    ''' <summary>The same pair on the last two points has no line after it: both are cut sharp.</summary>
+    <Theory>
+    <InlineData("R", "G01X50.000Y30.000", "G01X30.000Y30.000")>
+    <InlineData("F", "G01X50.000Y30.000", "G01X30.000Y30.000")>
+    <InlineData("RC", "G01X44.000Y24.000", "G01X30.000Y24.000")>
+    <InlineData("FC", "G01X44.000Y24.000", "G01X30.000Y24.000")>
+    Public Sub A_three_line_pair_on_the_last_two_points_is_cut_sharp(ByVal kind As String, ByVal first As String, ByVal second As String)
+        Open(kind)
+        Press("btnExe")
+        Grid.Rows.RemoveAt(4)
+        Press("btnExe")
+        HasBlock(Nc("a.nc"), first, second)
+    End Sub
+
     <Fact>
     Public Sub A_single_line_on_the_tool_centre_screens_ends_on_its_offset()
         For Each kind As String In {"RC", "FC"}
