@@ -201,15 +201,21 @@ Public Class ProgramTests
         Next
     End Sub
 
-    ''' <summary>A pair of equal negative R on corners that turn opposite ways fits no arc: both are cut sharp.</summary>
+    ''' <summary>
+    ''' A pair of equal negative R that fits no arc, on the last two points or on corners that turn
+    ''' opposite ways, is cut as two sharp corners.
+    ''' </summary>
     <Theory>
-    <InlineData("R", "G01X50.000Y0.000", "G01X50.000Y30.000")>
-    <InlineData("F", "G01X50.000Y0.000", "G01X50.000Y30.000")>
-    <InlineData("RC", "G01X44.000Y6.000", "G01X44.000Y36.000")>
-    <InlineData("FC", "G01X44.000Y6.000", "G01X44.000Y36.000")>
-    Public Sub A_three_line_pair_without_an_arc_keeps_both_corners(ByVal kind As String, ByVal first As String, ByVal second As String)
+    <InlineData("R", "G01X50.000Y30.000", "G01X30.000Y30.000", "G01X50.000Y0.000", "G01X50.000Y30.000")>
+    <InlineData("F", "G01X50.000Y30.000", "G01X30.000Y30.000", "G01X50.000Y0.000", "G01X50.000Y30.000")>
+    <InlineData("RC", "G01X44.000Y24.000", "G01X30.000Y24.000", "G01X44.000Y6.000", "G01X44.000Y36.000")>
+    <InlineData("FC", "G01X44.000Y24.000", "G01X30.000Y24.000", "G01X44.000Y6.000", "G01X44.000Y36.000")>
+    Public Sub A_three_line_pair_without_an_arc_is_cut_sharp(ByVal kind As String, ByVal last1 As String, ByVal last2 As String, ByVal first As String, ByVal second As String)
         Open(kind)
-        Check("rbnCood1", "rbnLine1", "rbnCood2", "rbnLine2")
+        Press("btnExe")
+        Grid.Rows.RemoveAt(4)
+        Press("btnExe")
+        HasBlock(Nc("a.nc"), last1, last2)
         Grid.Rows.Clear()
         Grid.Rows.Add("", "0", "0")
         Grid.Rows.Add("", "50", "0", "-5")
@@ -218,20 +224,6 @@ Public Class ProgramTests
         Press("btnExe")
         HasBlock(Nc("a.nc"), first, second)
         HasBlock(Nc("c.nc"), first, second)
-    End Sub
-
-    ''' <summary>The same pair on the last two points has no line after it: both are cut sharp.</summary>
-    <Theory>
-    <InlineData("R", "G01X50.000Y30.000", "G01X30.000Y30.000")>
-    <InlineData("F", "G01X50.000Y30.000", "G01X30.000Y30.000")>
-    <InlineData("RC", "G01X44.000Y24.000", "G01X30.000Y24.000")>
-    <InlineData("FC", "G01X44.000Y24.000", "G01X30.000Y24.000")>
-    Public Sub A_three_line_pair_on_the_last_two_points_is_cut_sharp(ByVal kind As String, ByVal first As String, ByVal second As String)
-        Open(kind)
-        Press("btnExe")
-        Grid.Rows.RemoveAt(4)
-        Press("btnExe")
-        HasBlock(Nc("a.nc"), first, second)
     End Sub
 
     <Fact>
