@@ -1,8 +1,8 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Issue 5: the contour screens' Load / Read Data / Write Data, grid edits, EDIT, TIME and Disp
-''' Coord (FormProfile*.5.vb), with GetData, GetNcTime, FormNcTime and FormList. The four screens
+''' The contour screens' Load / Read Data / Write Data, grid edits, EDIT, TIME and Disp
+''' Coord (FormProfile*.DataEntry.vb), with GetData, GetNcTime, FormNcTime and FormList. The four screens
 ''' are written differently, so most tests run on each of them.
 ''' </summary>
 Public Class DataTests
