@@ -52,16 +52,16 @@ Public Class FormMain
             '   (1)  Language.ini       ''''''''''''
             Curdr = Application.StartupPath
             If File.Exists(Curdr & "\Language.ini") Then
-                Dim swr As StreamReader
+                Dim sr As StreamReader
                 Dim lang As String = ""
                 Dim btnf As String = ""
-                swr = New StreamReader(Curdr & "\Language.ini")
+                sr = New StreamReader(Curdr & "\Language.ini")
                 ' Only an exact, case-sensitive "ENGLISH" selects English. Any other text or a
                 ' missing line gives Japanese.
-                lang = swr.ReadLine                             'ENGLISH
+                lang = sr.ReadLine                             'ENGLISH
                 ' Only an exact "OFF" hides the language button. A missing second line shows it.
-                btnf = swr.ReadLine                             'ON or OFF
-                swr.Close()
+                btnf = sr.ReadLine                             'ON or OFF
+                sr.Close()
                 'language mode
                 If lang = "ENGLISH" Then                   ' English
                     English = True
@@ -112,7 +112,7 @@ Public Class FormMain
     ''' The form is built before the rights check, but it is shown only if UserCheckRight returns
     ''' True.
     ''' </summary>
-    Private Sub btnProfile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnProfileR.Click
+    Private Sub btnProfileR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnProfileR.Click
         Dim fp As New FormProfileR
         If UserRightCheck.UserCheckRight() Then
             fp.ShowDialog()
@@ -120,7 +120,7 @@ Public Class FormMain
         End If
     End Sub
 
-    Private Sub btnProfile2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnProfileF.Click
+    Private Sub btnProfileF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnProfileF.Click
         Dim fp As New FormProfileF
         If UserRightCheck.UserCheckRight() Then
             fp.ShowDialog()
