@@ -4,7 +4,7 @@ Option Explicit On
 Partial Public Class FormProfileF
     Inherits System.Windows.Forms.Form
 
-    Private Sub FormCirDown_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormProfileF_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Both .ini files are read from the program folder. Each one is optional, and a missing
         ' file leaves the form defaults in place.
         Curdr = Application.StartupPath  '起動時のドライブ＋ディレクトリ設定
@@ -191,7 +191,7 @@ Partial Public Class FormProfileF
         End Try
     End Sub
 
-    Private Sub btnDisp_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDisp.Click
+    Private Sub btnDisp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDisp.Click
 
         Dim Frmdata As New FormGraphFigure
         ' The figure dialog opens only after analysis(1) succeeds. Nokoshi is set to 0 before it
@@ -205,7 +205,7 @@ Partial Public Class FormProfileF
 
     End Sub
 
-    Private Sub BtnDisp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispR.Click
+    Private Sub BtnDispR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispR.Click
         Dim Frmdata As New FormGraphCircle
         ' analysis(0) must succeed before the file check. FilePath must name an existing file, or
         ' the method stops with a message.

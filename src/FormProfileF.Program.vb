@@ -406,7 +406,7 @@ Partial Public Class FormProfileF
         Me.Close()
     End Sub
 
-    Private Sub FormCirDown_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub FormProfileF_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         Dim iNum As Integer
         Try

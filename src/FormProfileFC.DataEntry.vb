@@ -7,7 +7,7 @@ Partial Public Class FormProfileFC
     ''' Restores the last settings and point list from two files in the startup folder. If a file is
     ''' absent, its fields keep their current values.
     ''' </summary>
-    Private Sub FormCirDown_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormProfileFC_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim a As String
         Dim tbuf() As String
         Dim i As Integer
@@ -186,7 +186,7 @@ Partial Public Class FormProfileFC
         End Try
 
     End Sub
-    Private Sub btnDisp_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDisp.Click
+    Private Sub btnDisp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDisp.Click
         Dim frm As New FormGraphFigure
         ' The figure preview uses analysis(1), while the finish, confirm and time buttons use
         ' analysis(0). The dialog opens only when it returns True.
@@ -194,7 +194,7 @@ Partial Public Class FormProfileFC
             frm.ShowDialog()
         End If
     End Sub
-    Private Sub BtnDisp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispR.Click
+    Private Sub BtnDispR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispR.Click
         Dim frm As New FormGraphCircle
         If analysis(0) Then
             ' btnEditR_Click sets FilePath in this file, so the roughing file is checked at the

@@ -10,7 +10,7 @@ Partial Public Class FormProfileR
     ''' from EasyProfileData.ini, both looked for in the startup folder. A missing file is skipped
     ''' silently; only a read error reaches the message box.
     ''' </summary>
-    Private Sub FormCirDown_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormProfileR_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Curdr = Application.StartupPath                '起動しているフォルダ位置を保持
 
         Dim str As String   'EasyProfileData.ini の各行を読み込む一時変数
@@ -200,14 +200,14 @@ Partial Public Class FormProfileR
     ''' <summary>
     ''' The figure is shown only if analysis(1) succeeds. Nokoshi is zeroed before the dialog opens.
     ''' </summary>
-    Private Sub btnDisp_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDisp.Click
+    Private Sub btnDisp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDisp.Click
         Dim Form2 As New FormGraphFigure
 
         If analysis(1) = False Then Return
         Nokoshi = 0.0
         Form2.ShowDialog()
     End Sub
-    Private Sub BtnDisp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispR.Click
+    Private Sub BtnDispR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispR.Click
         Dim Form3 As New FormGraphCircle 'FormGraphCircleのインスタンスを作成
 
         ' analysis(0) must succeed and the roughing file must exist before anything is plotted.

@@ -3,7 +3,7 @@ Imports System.IO
 Partial Public Class FormProfileRC
     Inherits System.Windows.Forms.Form
 #Region " Eventhandler "
-    Private Sub FormCirDown_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub FormProfileRC_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
             Dim j As Integer
             ' This file and the Load handler share one fixed line order: the twenty text boxes
@@ -92,13 +92,12 @@ Partial Public Class FormProfileRC
             End If
         End Try
     End Sub
-    Private Sub FormCirDown_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub FormProfileRC_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         ' Curdr is set here and reused by the closing handler, so both ini files always sit in the
         ' startup folder.
         Curdr = Application.StartupPath
         ' ***  荒取りEasyProfileC  データ読込み
         Try
-            Dim str As String
             Dim i As Integer
             ' With no settings file, the controls keep their designer values and no option flags
             ' are set.
@@ -269,7 +268,7 @@ Partial Public Class FormProfileRC
             End If
         End Try
     End Sub
-    Private Sub btnDisp_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDisp.Click
+    Private Sub btnDisp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDisp.Click
         'Ver1.41E
         Dim fm As New FormGraphFigure
         ' The figure dialog opens only when analysis(1) succeeds.
@@ -277,7 +276,7 @@ Partial Public Class FormProfileRC
             fm.ShowDialog()
         End If
     End Sub
-    Private Sub BtnDisp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispR.Click
+    Private Sub BtnDispR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDispR.Click
         '荒取り
         Dim fm As New FormGraphCircle
         If analysis(0) Then
