@@ -29,12 +29,11 @@ Partial Public Class FormProfileF
             backup()
         End If
         Dim flag As Integer
-        Dim I, II As Integer
+        Dim I As Integer
         Dim X, Y, R As Double
-        Dim ANG As Double
         Dim Xn, Yn, Temp As Double
         '-----------------------------------------------------------------
-        If SelectFlag = 1 Then     'X axis secular transformation
+        If SelectFlag = 1 Then     'X axis mirror
             For I = 1 To Num
                 XX(I) = Xvv(I) * -1
                 YY(I) = Yvv(I)
@@ -56,7 +55,7 @@ Partial Public Class FormProfileF
             Exit Sub
         End If
         '-----------------------------------------------------------------
-        If SelectFlag = 2 Then     'Y axis secular transformation
+        If SelectFlag = 2 Then     'Y axis mirror
 
             For I = 1 To Num
                 XX(I) = Xvv(I)

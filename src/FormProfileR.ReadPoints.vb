@@ -267,7 +267,7 @@ Partial Public Class FormProfileR
             ' checked. Nothing is checked unless Num is at least 3.
             For i = 2 To CommonModule.Num - 1
                 If CommonModule.Rvv(i) > 0 Then
-                    Dim CutR As Double = CommonModule.Rvv(i)
+                    Dim CornerR As Double = CommonModule.Rvv(i)
                     onl = New Line(CommonModule.Xvv(i - 1), CommonModule.Yvv(i - 1), _
                                     CommonModule.Xvv(i), CommonModule.Yvv(i))
                     onl2 = New Line(CommonModule.Xvv(i), CommonModule.Yvv(i), _
@@ -279,7 +279,7 @@ Partial Public Class FormProfileR
                     If rl = 1 Then
                         ' This is only a warning. The loop goes on and the function still returns
                         ' True.
-                        If CutR < CommonModule.CutR Then
+                        If CornerR < CommonModule.CutR Then
                             If CommonModule.English Then
                                 MsgBox("Corner R is less than cutter radius.", MsgBoxStyle.OkOnly, "Error!")
                             Else
