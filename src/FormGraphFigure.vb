@@ -23,7 +23,7 @@ Public Class FormGraphFigure
     Dim Pos1 As Point, Pos2 As Point
 
 #Region " 起動処理 "
-    Private Sub FormGraphCirlce_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormGraphFigure_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         icl = True
         ictr = True
@@ -577,8 +577,8 @@ Public Class FormGraphFigure
                 Exit Sub
             End If
             ' 描画域の大きさを取得
-            Pwidth = CInt(PictureBox1.Width)        ' 描画域の幅(pixcel)
-            Pheight = CInt(PictureBox1.Height)      ' 描画域の高さ(pixcel)
+            Pwidth = PictureBox1.Width        ' 描画域の幅(pixcel)
+            Pheight = PictureBox1.Height      ' 描画域の高さ(pixcel)
 
             Dim cp, cq As Integer
 
@@ -588,8 +588,8 @@ Public Class FormGraphFigure
             Dim k As Double
             cp = CInt(Pwidth / 2)
             cq = CInt(Pheight / 2)
-            r_p = CDbl(Math.Abs(Pos2.X - Pos1.X)) / CDbl(Pwidth)
-            r_q = CDbl(Math.Abs(Pos2.Y - Pos1.Y)) / CDbl(Pheight)  '新枠高さの表示域高さとの比(0<r<1)
+            r_p = Math.Abs(Pos2.X - Pos1.X) / Pwidth
+            r_q = Math.Abs(Pos2.Y - Pos1.Y) / Pheight  '新枠高さの表示域高さとの比(0<r<1)
             If r_p > r_q Then
                 k = r_p
             Else
@@ -609,8 +609,8 @@ Public Class FormGraphFigure
             Scal = Scal / k
             ' xp and yp are set so that the frame midpoint lands on the area center cp, cq under
             ' the new scale.
-            xp = CDbl(cp) - xk * Scal
-            yp = CDbl(cq) + xq * Scal
+            xp = cp - xk * Scal
+            yp = cq + xq * Scal
 
             grp = PictureBox1.CreateGraphics()
             CirclePlot(0)
