@@ -15,14 +15,14 @@ Partial Public Class FormProfileFC
     ''' only warns and still returns True.
     ''' </summary>
     Private Function analysis2(ByVal ist As Integer) As Boolean
-        Dim bf, k As Integer
-        Dim sb, sx, sy, sw, sh, hx As Double
-        Dim su, sz, aa, ka As Double
-        Dim cx, cy, ab, bz, sv As Double
-        Dim ej As Pnt, el, cj As Line
-        ej = New Pnt
+        Dim col, i, k As Integer
+        Dim cbx, cby, cang, cvx, bay, bax As Double
+        Dim crot, corner, crot2, cvy As Double
+        Dim csx, csy, d1, d2, cang2 As Double
+        Dim sol As Pnt, line1, line2 As Line
+        sol = New Pnt
         Num = 0
-        Dim atai As Double
+        Dim cornerR As Double
         Num2 = DataGridView1.RowCount
         For k = 0 To Num2 - 1
             txtNo = DataGridView1.Item(0, k).Value
@@ -53,9 +53,9 @@ Partial Public Class FormProfileFC
             Next
             ' An empty corner radius becomes 0, which skips the corner check for that point.
             If txtCorner = "" Then
-                sz = 0
+                corner = 0
             Else
-                sz = CDbl(txtCorner)
+                corner = CDbl(txtCorner)
             End If
             ' Column 0 is renumbered to the 1-based row position.
             DataGridView1.Item(0, k).Value = k + 1
@@ -65,7 +65,7 @@ Partial Public Class FormProfileFC
                 Num = Num + 1
                 Xvv(Num) = CDbl(txtXV)
                 Yvv(Num) = CDbl(txtYV)
-                Rvv(Num) = sz
+                Rvv(Num) = corner
                 GoTo Line1
             End If
             If txtBX = "" Or txtBY = "" Or txtAng = "" Then
@@ -77,48 +77,48 @@ Partial Public Class FormProfileFC
                 analysis2 = False
                 Exit Function
             Else
-                sb = CDbl(txtBX)
-                sx = CDbl(txtBY)
-                sy = CDbl(txtAng)
-                su = sy * PI / 180
+                cbx = CDbl(txtBX)
+                cby = CDbl(txtBY)
+                cang = CDbl(txtAng)
+                crot = cang * PI / 180
                 If txtXV <> "" And txtYV = "" Then
-                    sw = CDbl(txtXV)
+                    cvx = CDbl(txtXV)
                     If txtBXV = "" And txtBYV = "" Then
                         DataGridView1.Item(10, k).Value = 2
                         Num = Num + 1
-                        Xvv(Num) = sw
+                        Xvv(Num) = cvx
                         ' This is the point on the angle line at the given X. Example: base (0,
                         ' 0), angle 45 and X 10 give Y 10.
-                        Yvv(Num) = (sw - sb) * Tan(su) + sx
-                        Rvv(Num) = sz
+                        Yvv(Num) = (cvx - cbx) * Tan(crot) + cby
+                        Rvv(Num) = corner
                     Else
                         If txtBXV = "" And txtBYV <> "" Then
-                            cx = 0
-                            cy = CDbl(txtBYV)
-                            ' Offsets rotate with the angle: cx runs along the line and cy across
-                            ' it. Example: angle 0, base (10, 0) and cy 5 give (10, 5), so the
+                            csx = 0
+                            csy = CDbl(txtBYV)
+                            ' Offsets rotate with the angle: csx runs along the line and csy across
+                            ' it. Example: angle 0, base (10, 0) and csy 5 give (10, 5), so the
                             ' line moves parallel by 5.
-                            hx = sb + cx * Cos(su) - cy * Sin(su)
-                            sh = sx + cx * Sin(su) + cy * Cos(su)
+                            bax = cbx + csx * Cos(crot) - csy * Sin(crot)
+                            bay = cby + csx * Sin(crot) + csy * Cos(crot)
                             DataGridView1.Item(10, k).Value = 5
                             Num = Num + 1
-                            Xvv(Num) = sw
-                            Yvv(Num) = (sw - hx) * Tan(su) + sh
-                            Rvv(Num) = sz
+                            Xvv(Num) = cvx
+                            Yvv(Num) = (cvx - bax) * Tan(crot) + bay
+                            Rvv(Num) = corner
                         Else
                             If txtBXV <> "" And txtBYV = "" Then
-                                cx = CDbl(txtBXV)
-                                cy = 0
-                                hx = sb + cx * Cos(su) - cy * Sin(su)
-                                sh = sx + cx * Sin(su) + cy * Cos(su)
+                                csx = CDbl(txtBXV)
+                                csy = 0
+                                bax = cbx + csx * Cos(crot) - csy * Sin(crot)
+                                bay = cby + csx * Sin(crot) + csy * Cos(crot)
                                 ' After an offset along the line, the contour line turns 90
                                 ' degrees to it through the shifted point.
-                                aa = su - PI / 2
+                                crot2 = crot - PI / 2
                                 DataGridView1.Item(10, k).Value = 7
                                 Num = Num + 1
-                                Xvv(Num) = sw
-                                Yvv(Num) = (sw - hx) * Tan(aa) + sh
-                                Rvv(Num) = sz
+                                Xvv(Num) = cvx
+                                Yvv(Num) = (cvx - bax) * Tan(crot2) + bay
+                                Rvv(Num) = corner
                             Else
                                 If English Then
                                     MsgBox("Data type is unknown.", , "Error!")
@@ -133,38 +133,38 @@ Partial Public Class FormProfileFC
                     GoTo Line1
                 End If
                 If txtXV = "" And txtYV <> "" Then
-                    ka = CDbl(txtYV)
+                    cvy = CDbl(txtYV)
                     If txtBXV = "" And txtBYV = "" Then
                         DataGridView1.Item(10, k).Value = 3
                         Num = Num + 1
                         ' The same line is solved for X from the given Y. Example: base (0, 0),
                         ' angle 45 and Y 10 give X 10.
-                        Xvv(Num) = sb + (ka - sx) / Tan(su)
-                        Yvv(Num) = ka
-                        Rvv(Num) = sz
+                        Xvv(Num) = cbx + (cvy - cby) / Tan(crot)
+                        Yvv(Num) = cvy
+                        Rvv(Num) = corner
                     Else
                         If txtBXV = "" And txtBYV <> "" Then
-                            cx = 0
-                            cy = CDbl(txtBYV)
-                            hx = sb + cx * Cos(su) - cy * Sin(su)
-                            sh = sx + cx * Sin(su) + cy * Cos(su)
+                            csx = 0
+                            csy = CDbl(txtBYV)
+                            bax = cbx + csx * Cos(crot) - csy * Sin(crot)
+                            bay = cby + csx * Sin(crot) + csy * Cos(crot)
                             DataGridView1.Item(10, k).Value = 6
                             Num = Num + 1
-                            Xvv(Num) = hx + (ka - sh) / Tan(su)
-                            Yvv(Num) = ka
-                            Rvv(Num) = sz
+                            Xvv(Num) = bax + (cvy - bay) / Tan(crot)
+                            Yvv(Num) = cvy
+                            Rvv(Num) = corner
                         Else
                             If txtBXV <> "" And txtBYV = "" Then
-                                cx = CDbl(txtBXV)
-                                cy = 0
-                                hx = sb + cx * Cos(su) - cy * Sin(su)
-                                sh = sx + cx * Sin(su) + cy * Cos(su)
-                                aa = su - PI / 2
+                                csx = CDbl(txtBXV)
+                                csy = 0
+                                bax = cbx + csx * Cos(crot) - csy * Sin(crot)
+                                bay = cby + csx * Sin(crot) + csy * Cos(crot)
+                                crot2 = crot - PI / 2
                                 DataGridView1.Item(10, k).Value = 8
                                 Num = Num + 1
-                                Xvv(Num) = hx + (ka - sh) / Tan(aa)
-                                Yvv(Num) = ka
-                                Rvv(Num) = sz
+                                Xvv(Num) = bax + (cvy - bay) / Tan(crot2)
+                                Yvv(Num) = cvy
+                                Rvv(Num) = corner
                             Else
                                 If English Then
                                     MsgBox("Data type is unknown.", , "Error!")
@@ -188,18 +188,18 @@ Partial Public Class FormProfileFC
                         analysis2 = False
                         Exit Function
                     End If
-                    cx = CDbl(txtBXV)
-                    cy = CDbl(txtBYV)
+                    csx = CDbl(txtBXV)
+                    csy = CDbl(txtBYV)
                     ' The point is counted before the type 9 checks. A failure there leaves the
                     ' function, so no half-filled entry is used.
                     Num = Num + 1
                     If txtAng2 <> "" Then
                         DataGridView1.Item(10, k).Value = 9
-                        sv = CDbl(txtAng2)
-                        aa = sv * PI / 180
+                        cang2 = CDbl(txtAng2)
+                        crot2 = cang2 * PI / 180
                         ' Angles are compared in degrees as directions, so 0 and 180 are the same
-                        ' line. A bf of 0 from Intsec below gets the same message.
-                        If System.Math.Abs(System.Math.IEEERemainder(sy - sv, 180)) < 1 Then
+                        ' line. A col of 0 from Intsec below gets the same message.
+                        If System.Math.Abs(System.Math.IEEERemainder(cang - cang2, 180)) < 1 Then
                             If English Then
                                 MsgBox("Difference of Angle1 and Angle2 is less than 1 degree.", , "Error!")
                             Else
@@ -208,18 +208,18 @@ Partial Public Class FormProfileFC
                             analysis2 = False
                             Exit Function
                         End If
-                        hx = sb + 100
-                        sh = sx + 100 * Tan(su)
+                        bax = cbx + 100
+                        bay = cby + 100 * Tan(crot)
                         ' This is the angle 1 line through the base point. Its second point lies
                         ' 100 units further along X.
-                        el = New Line(sb, sx, hx, sh)
-                        hx = cx + 100
-                        sh = cy + 100 * Tan(aa)
+                        line1 = New Line(cbx, cby, bax, bay)
+                        bax = csx + 100
+                        bay = csy + 100 * Tan(crot2)
                         ' For type 9 the Angle X and Y columns are an absolute point on the angle
                         ' 2 line, not offsets from the base point.
-                        cj = New Line(cx, cy, hx, sh)
-                        el.Intsec(cj, ej, bf, ab, bz)
-                        If bf = 0 Then
+                        line2 = New Line(csx, csy, bax, bay)
+                        line1.Intsec(line2, sol, col, d1, d2)
+                        If col = 0 Then
                             If English Then
                                 MsgBox("Difference of Angle1 and Angle2 is less than 1 degree.", , "Error!")
                             Else
@@ -228,16 +228,16 @@ Partial Public Class FormProfileFC
                             analysis2 = False
                             Exit Function
                         End If
-                        Xvv(Num) = ej.X
-                        Yvv(Num) = ej.Y
-                        Rvv(Num) = sz
+                        Xvv(Num) = sol.X
+                        Yvv(Num) = sol.Y
+                        Rvv(Num) = corner
                     Else
                         DataGridView1.Item(10, k).Value = 4
                         ' Type 4 is the base point plus the offset rotated by the angle. Example:
                         ' base (10, 0), angle 90 and offset (5, 0) give (10, 5).
-                        Xvv(Num) = sb + cx * Cos(su) - cy * Sin(su)
-                        Yvv(Num) = sx + cx * Sin(su) + cy * Cos(su)
-                        Rvv(Num) = sz
+                        Xvv(Num) = cbx + csx * Cos(crot) - csy * Sin(crot)
+                        Yvv(Num) = cby + csx * Sin(crot) + csy * Cos(crot)
+                        Rvv(Num) = corner
                     End If
                     GoTo Line1
                 End If
@@ -263,16 +263,16 @@ Line1:
         End If
         ' Only interior points have a neighbour on both sides, so the first and last points are
         ' never checked.
-        For bf = 2 To Num - 1
-            If Rvv(bf) > 0 Then
-                atai = Rvv(bf)
-                el = New Line(Xvv(bf - 1), Yvv(bf - 1), Xvv(bf), Yvv(bf))
-                cj = New Line(Xvv(bf), Yvv(bf), Xvv(bf + 1), Yvv(bf + 1))
-                ej = New Pnt(Xvv(bf + 1), Yvv(bf + 1))
+        For i = 2 To Num - 1
+            If Rvv(i) > 0 Then
+                cornerR = Rvv(i)
+                line1 = New Line(Xvv(i - 1), Yvv(i - 1), Xvv(i), Yvv(i))
+                line2 = New Line(Xvv(i), Yvv(i), Xvv(i + 1), Yvv(i + 1))
+                sol = New Pnt(Xvv(i + 1), Yvv(i + 1))
                 ' RorL returning 1 is taken as an inside corner, where CutR plus Nokoshi must fit
                 ' within the corner radius.
-                If el.RorL(ej) = 1 Then
-                    If atai < (CutR + Nokoshi) Then
+                If line1.RorL(sol) = 1 Then
+                    If cornerR < (CutR + Nokoshi) Then
                         If English Then
                             MsgBox("Corner R is less than (cutter radius + Remainder).", , "Error!")
                         Else
@@ -281,7 +281,7 @@ Line1:
                     End If
                 End If
             End If
-        Next bf
+        Next i
         analysis2 = True
     End Function
 #End Region
