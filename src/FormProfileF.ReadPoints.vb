@@ -14,20 +14,20 @@ Partial Public Class FormProfileF
     ''' </summary>
     Private Function analysis2(ByVal ist As Integer) As Boolean
 
-        Dim X2, Y2 As Double
-        Dim angl As Double
+        Dim cvx, cvy As Double
+        Dim cang As Double
         Dim i, m As Integer
 
         Dim ptx As New Pnt
 
-        Dim m1, m2 As Double
-        Dim a, b As Double
+        Dim cbx, cby As Double
+        Dim crot, crot2 As Double
         Dim l1, l2 As Line
 
-        Dim angl2 As Double
-        Dim R3 As Double
-        Dim e4, e5, e6, e7 As Double
-        Dim c1, c2, c3, c4 As Double
+        Dim ang2 As Double
+        Dim corner As Double
+        Dim csx, csy, bax, bay As Double
+        Dim px2, py2, d1, d2 As Double
         Dim flg As Integer
 
         Num = 0
@@ -57,7 +57,7 @@ Partial Public Class FormProfileF
             For Each cell As String In {txtXV, txtYV, txtCorner, txtBX, txtBY, txtAng, txtBXV, txtBYV, txtAng2}
                 If cell <> "" And IsNumeric(cell) = False Then
                     If English = True Then
-                        MsgBox("There is a value that is not a number.", , "Error!")
+                        MsgBox("There is crot value that is not crot number.", , "Error!")
                     Else
                         MsgBox("数値でないデータがあります。", , "エラー！")
                     End If
@@ -69,9 +69,9 @@ Partial Public Class FormProfileF
             ' An empty corner means no radius; such points are skipped by the inner corner check
             ' below.
             If txtCorner = "" Then
-                R3 = 0.0#
+                corner = 0.0#
             Else
-                R3 = CDbl(txtCorner)
+                corner = CDbl(txtCorner)
             End If
 
             ' Renumbers column 0 so the row numbers always run 1, 2, 3 with no gaps.
@@ -86,9 +86,9 @@ Partial Public Class FormProfileF
                 Num = Num + 1
                 Xvv(Num) = CDbl(txtXV)
                 Yvv(Num) = CDbl(txtYV)
-                Rvv(Num) = R3
+                Rvv(Num) = corner
 
-                GoTo label_d90
+                GoTo NextRow
 
             End If
 
@@ -108,19 +108,19 @@ Partial Public Class FormProfileF
                 Exit Function
             End If
 
-            m1 = CDbl(txtBX)
-            m2 = CDbl(txtBY)
+            cbx = CDbl(txtBX)
+            cby = CDbl(txtBY)
 
-            angl = CDbl(txtAng)
+            cang = CDbl(txtAng)
 
             ' The angle is entered in degrees; the math functions use radians.
-            a = angl * Math.PI / 180.0
+            crot = cang * Math.PI / 180.0
 
             If txtXV <> "" And txtYV = "" Then
 
                 'ＴＹＰＥ２
 
-                X2 = CDbl(txtXV)
+                cvx = CDbl(txtXV)
 
                 If txtBXV = "" And txtBYV = "" Then
 
@@ -129,58 +129,58 @@ Partial Public Class FormProfileF
                     DataGridView1.Item(10, i).Value = 2
 
                     Num = Num + 1
-                    Xvv(Num) = X2
+                    Xvv(Num) = cvx
                     ' Y on the line through the base point at the given angle. For example, base
                     ' (0,0), angle 45 and X 10 give Y 10.
-                    Yvv(Num) = (X2 - m1) * Math.Tan(a) + m2
-                    Rvv(Num) = R3
+                    Yvv(Num) = (cvx - cbx) * Math.Tan(crot) + cby
+                    Rvv(Num) = corner
 
-                    GoTo label_10
+                    GoTo NextRow
 
                 ElseIf txtBXV = "" And txtBYV <> "" Then
 
                     'ＴＹＰＥ５
 
-                    e4 = 0.0#
-                    e5 = CDbl(txtBYV)
+                    csx = 0.0#
+                    csy = CDbl(txtBYV)
 
-                    ' Rotates the offset (e4, e5) by the angle and adds it to the base point. This
-                    ' gives a point on a line parallel to the base line, shifted sideways by e5.
-                    ' For example, base (10,0), angle 90 and e5 5 give about (5,0).
-                    e6 = m1 + e4 * Math.Cos(a) - e5 * Math.Sin(a)
-                    e7 = m2 + e4 * Math.Sin(a) + e5 * Math.Cos(a)
+                    ' Rotates the offset (csx, csy) by the angle and adds it to the base point. This
+                    ' gives a point on a line parallel to the base line, shifted sideways by csy.
+                    ' For example, base (10,0), angle 90 and csy 5 give about (5,0).
+                    bax = cbx + csx * Math.Cos(crot) - csy * Math.Sin(crot)
+                    bay = cby + csx * Math.Sin(crot) + csy * Math.Cos(crot)
 
                     DataGridView1.Item(10, i).Value = 5
 
                     Num = Num + 1
-                    Xvv(Num) = X2
-                    Yvv(Num) = (X2 - e6) * Math.Tan(a) + e7
-                    Rvv(Num) = R3
+                    Xvv(Num) = cvx
+                    Yvv(Num) = (cvx - bax) * Math.Tan(crot) + bay
+                    Rvv(Num) = corner
 
-                    GoTo label_10
+                    GoTo NextRow
 
                 ElseIf txtBXV <> "" And txtBYV = "" Then
 
                     'ＴＹＰＥ７
 
-                    e4 = CDbl(txtBXV)
-                    e5 = 0.0#
+                    csx = CDbl(txtBXV)
+                    csy = 0.0#
 
-                    e6 = m1 + e4 * Math.Cos(a) - e5 * Math.Sin(a)
-                    e7 = m2 + e4 * Math.Sin(a) + e5 * Math.Cos(a)
+                    bax = cbx + csx * Math.Cos(crot) - csy * Math.Sin(crot)
+                    bay = cby + csx * Math.Sin(crot) + csy * Math.Cos(crot)
 
                     ' Type 7 uses the line at right angles to the angle direction, through the
-                    ' point e4 along the base line.
-                    angl2 = a - Math.PI / 2.0
+                    ' point csx along the base line.
+                    ang2 = crot - Math.PI / 2.0
 
                     DataGridView1.Item(10, i).Value = 7
 
                     Num = Num + 1
-                    Xvv(Num) = X2
-                    Yvv(Num) = (X2 - e6) * Math.Tan(angl2) + e7
-                    Rvv(Num) = R3
+                    Xvv(Num) = cvx
+                    Yvv(Num) = (cvx - bax) * Math.Tan(ang2) + bay
+                    Rvv(Num) = corner
 
-                    GoTo label_10
+                    GoTo NextRow
 
                 Else
 
@@ -202,7 +202,7 @@ Partial Public Class FormProfileF
 
                 'ＴＹＰＥ３
 
-                Y2 = CDbl(txtYV)
+                cvy = CDbl(txtYV)
 
                 If txtBXV = "" And txtBYV = "" Then
 
@@ -212,52 +212,52 @@ Partial Public Class FormProfileF
 
                     Num = Num + 1
                     ' X on the same base line, solved from the given Y.
-                    Xvv(Num) = m1 + (Y2 - m2) / Math.Tan(a)
-                    Yvv(Num) = Y2
-                    Rvv(Num) = R3
+                    Xvv(Num) = cbx + (cvy - cby) / Math.Tan(crot)
+                    Yvv(Num) = cvy
+                    Rvv(Num) = corner
 
-                    GoTo label_10
+                    GoTo NextRow
 
                 ElseIf txtBXV = "" And txtBYV <> "" Then
 
                     'ＴＹＰＥ６
 
-                    e4 = 0.0#
-                    e5 = CDbl(txtBYV)
+                    csx = 0.0#
+                    csy = CDbl(txtBYV)
 
-                    e6 = m1 + e4 * Math.Cos(a) - e5 * Math.Sin(a)
-                    e7 = m2 + e4 * Math.Sin(a) + e5 * Math.Cos(a)
+                    bax = cbx + csx * Math.Cos(crot) - csy * Math.Sin(crot)
+                    bay = cby + csx * Math.Sin(crot) + csy * Math.Cos(crot)
 
                     DataGridView1.Item(10, i).Value = 6
 
                     Num = Num + 1
-                    Xvv(Num) = e6 + (Y2 - e7) / Math.Tan(a)
-                    Yvv(Num) = Y2
-                    Rvv(Num) = R3
+                    Xvv(Num) = bax + (cvy - bay) / Math.Tan(crot)
+                    Yvv(Num) = cvy
+                    Rvv(Num) = corner
 
-                    GoTo label_10
+                    GoTo NextRow
 
 
                 ElseIf txtBXV <> "" And txtBYV = "" Then
 
                     'ＴＹＰＥ８
 
-                    e4 = CDbl(txtBXV)
-                    e5 = 0.0#
+                    csx = CDbl(txtBXV)
+                    csy = 0.0#
 
-                    e6 = m1 + e4 * Math.Cos(a) - e5 * Math.Sin(a)
-                    e7 = m2 + e4 * Math.Sin(a) + e5 * Math.Cos(a)
+                    bax = cbx + csx * Math.Cos(crot) - csy * Math.Sin(crot)
+                    bay = cby + csx * Math.Sin(crot) + csy * Math.Cos(crot)
 
-                    angl2 = a - Math.PI / 2.0
+                    ang2 = crot - Math.PI / 2.0
 
                     DataGridView1.Item(10, i).Value = 8
 
                     Num = Num + 1
-                    Xvv(Num) = e6 + (Y2 - e7) / Math.Tan(angl2)
-                    Yvv(Num) = Y2
-                    Rvv(Num) = R3
+                    Xvv(Num) = bax + (cvy - bay) / Math.Tan(ang2)
+                    Yvv(Num) = cvy
+                    Rvv(Num) = corner
 
-                    GoTo label_10
+                    GoTo NextRow
 
                 Else
 
@@ -295,8 +295,8 @@ Partial Public Class FormProfileF
                 End If
 
 
-                e4 = CDbl(txtBXV)
-                e5 = CDbl(txtBYV)
+                csx = CDbl(txtBXV)
+                csy = CDbl(txtBYV)
                 Num = Num + 1
 
                 If txtAng2 <> "" Then
@@ -304,13 +304,13 @@ Partial Public Class FormProfileF
 
                     DataGridView1.Item(10, i).Value = 9
 
-                    angl2 = CDbl(txtAng2)
+                    ang2 = CDbl(txtAng2)
 
-                    b = angl2 * Math.PI / 180.0
+                    crot2 = ang2 * Math.PI / 180.0
 
                     ' Compares the degree values as directions, so 0 and 180 are the same line. A
                     ' flg of 0 from Intsec is handled below with the same message.
-                    If Math.Abs(Math.IEEERemainder(angl - angl2, 180.0)) < 1.0 Then
+                    If Math.Abs(Math.IEEERemainder(cang - ang2, 180.0)) < 1.0 Then
 
                         'エラー（角度と角度２の差が１度より小さい）
 
@@ -327,15 +327,15 @@ Partial Public Class FormProfileF
 
                     ' Each line's second point is 100 along X, so the line's slope follows its
                     ' angle.
-                    c1 = m1 + 100.0
-                    c2 = m2 + 100.0 * Math.Tan(a)
-                    l1 = New Line(m1, m2, c1, c2)
+                    px2 = cbx + 100.0
+                    py2 = cby + 100.0 * Math.Tan(crot)
+                    l1 = New Line(cbx, cby, px2, py2)
 
-                    c1 = e4 + 100.0
-                    c2 = e5 + 100.0 * Math.Tan(b)
-                    l2 = New Line(e4, e5, c1, c2)
+                    px2 = csx + 100.0
+                    py2 = csy + 100.0 * Math.Tan(crot2)
+                    l2 = New Line(csx, csy, px2, py2)
 
-                    l1.Intsec(l2, ptx, flg, c3, c4)
+                    l1.Intsec(l2, ptx, flg, d1, d2)
 
                     If flg = 0 Then
 
@@ -354,7 +354,7 @@ Partial Public Class FormProfileF
 
                     Xvv(Num) = ptx.X
                     Yvv(Num) = ptx.Y
-                    Rvv(Num) = R3
+                    Rvv(Num) = corner
 
                 Else
                     ' ＴＹＰＥ４
@@ -363,19 +363,18 @@ Partial Public Class FormProfileF
 
                     ' Type 4 is the base point plus the offsets rotated by the angle. For example,
                     ' base (0,0), angle 90 and offsets (10,0) give about (0,10).
-                    Xvv(Num) = m1 + e4 * Math.Cos(a) - e5 * Math.Sin(a)
-                    Yvv(Num) = m2 + e4 * Math.Sin(a) + e5 * Math.Cos(a)
-                    Rvv(Num) = R3
+                    Xvv(Num) = cbx + csx * Math.Cos(crot) - csy * Math.Sin(crot)
+                    Yvv(Num) = cby + csx * Math.Sin(crot) + csy * Math.Cos(crot)
+                    Rvv(Num) = corner
 
                 End If
 
             End If
 
-label_10:
+NextRow:
 
 
             '#####################################################################
-label_d90:
 
         Next
 
@@ -410,7 +409,7 @@ label_d90:
 
             If Rvv(i) > 0.0# Then
 
-                R3 = Rvv(i)
+                corner = Rvv(i)
 
                 l1 = New Line(Xvv(i - 1), Yvv(i - 1), Xvv(i), Yvv(i))
                 l2 = New Line(Xvv(i), Yvv(i), Xvv(i + 1), Yvv(i + 1))
@@ -422,7 +421,7 @@ label_d90:
 
                 If m = 1 Then
                     ' This only warns: the function still returns True.
-                    If R3 < CutR Then
+                    If corner < CutR Then
                         If English = True Then
                             MsgBox("Corner R is less than cutter radius.", , "Error!")
                         Else

@@ -66,7 +66,7 @@ Partial Public Class FormProfileFC
                 Xvv(Num) = CDbl(txtXV)
                 Yvv(Num) = CDbl(txtYV)
                 Rvv(Num) = corner
-                GoTo Line1
+                GoTo NextRow
             End If
             If txtBX = "" Or txtBY = "" Or txtAng = "" Then
                 If English Then
@@ -130,7 +130,7 @@ Partial Public Class FormProfileFC
                             End If
                         End If
                     End If
-                    GoTo Line1
+                    GoTo NextRow
                 End If
                 If txtXV = "" And txtYV <> "" Then
                     cvy = CDbl(txtYV)
@@ -176,7 +176,7 @@ Partial Public Class FormProfileFC
                             End If
                         End If
                     End If
-                    GoTo Line1
+                    GoTo NextRow
                 End If
                 If txtXV = "" And txtYV = "" Then
                     If txtBXV = "" Or txtBYV = "" Then
@@ -239,10 +239,10 @@ Partial Public Class FormProfileFC
                         Yvv(Num) = cby + csx * Sin(crot) + csy * Cos(crot)
                         Rvv(Num) = corner
                     End If
-                    GoTo Line1
+                    GoTo NextRow
                 End If
             End If
-Line1:
+NextRow:
         Next k
         ' Num stays 0 when the first row already ends the list.
         If Num = 0 Then
