@@ -10,10 +10,10 @@ Partial Public Class FormProfileR
     Private Function analysis2(ByVal ist As Integer) As Boolean
         Dim i As Integer, cbx As Double, cby As Double, cang As Double, crot As Double
         Dim cvx As Double, cvy As Double, csx As Double, csy As Double
-        Dim prov As Double
+        Dim corner As Double
         Dim bpx As Double, bpy As Double, bax As Double, bay As Double
-        Dim onBl As Line, B2ang As Double, sol As New Pnt
-        Dim col As Integer, tdst As Double, tang As Double, B2ang2 As Double, onAll As Line
+        Dim line1 As Line, crot2 As Double, sol As New Pnt
+        Dim col As Integer, d1 As Double, d2 As Double, cang2 As Double, line2 As Line
 
         CommonModule.Num = 0
         CommonModule.Num2 = DataGridView1.RowCount
@@ -49,10 +49,10 @@ Partial Public Class FormProfileR
             Next
 
             If txtCorner = "" Then
-                prov = 0
+                corner = 0
             Else
                 ' This is an implicit conversion; non-numeric text was refused above.
-                prov = txtCorner
+                corner = txtCorner
             End If
 
             DataGridView1.Item(0, i).Value = i + 1
@@ -66,7 +66,7 @@ Partial Public Class FormProfileR
                 CommonModule.Num = CommonModule.Num + 1
                 CommonModule.Xvv(CommonModule.Num) = txtXV
                 CommonModule.Yvv(CommonModule.Num) = txtYV
-                CommonModule.Rvv(CommonModule.Num) = prov
+                CommonModule.Rvv(CommonModule.Num) = corner
             Else
 
                 If txtBX = "" Or txtBY = "" Or txtAng = "" Then
@@ -91,7 +91,7 @@ Partial Public Class FormProfileR
                         CommonModule.Xvv(CommonModule.Num) = cvx
                         ' For example, base (0,0), angle 45 and X 10 give Y 10.
                         CommonModule.Yvv(CommonModule.Num) = (cvx - cbx) * Math.Tan(crot) + cby
-                        CommonModule.Rvv(CommonModule.Num) = prov
+                        CommonModule.Rvv(CommonModule.Num) = corner
 
                     ElseIf txtBXV = "" And txtBYV <> "" Then
                         csx = 0
@@ -105,7 +105,7 @@ Partial Public Class FormProfileR
                         CommonModule.Num = CommonModule.Num + 1
                         CommonModule.Xvv(CommonModule.Num) = cvx
                         CommonModule.Yvv(CommonModule.Num) = (cvx - bax) * Math.Tan(crot) + bay
-                        CommonModule.Rvv(CommonModule.Num) = prov
+                        CommonModule.Rvv(CommonModule.Num) = corner
 
                     ElseIf txtBXV <> "" And txtBYV = "" Then
                         csx = txtBXV
@@ -120,7 +120,7 @@ Partial Public Class FormProfileR
                         CommonModule.Num = CommonModule.Num + 1
                         CommonModule.Xvv(CommonModule.Num) = cvx
                         CommonModule.Yvv(CommonModule.Num) = (cvx - bax) * Math.Tan(crot) + bay
-                        CommonModule.Rvv(CommonModule.Num) = prov
+                        CommonModule.Rvv(CommonModule.Num) = corner
 
                     Else
                         If CommonModule.English Then
@@ -140,7 +140,7 @@ Partial Public Class FormProfileR
                         ' For example, base (0,0), angle 45 and Y 10 give X 10.
                         CommonModule.Xvv(CommonModule.Num) = cbx + (cvy - cby) / Math.Tan(crot)
                         CommonModule.Yvv(CommonModule.Num) = cvy
-                        CommonModule.Rvv(CommonModule.Num) = prov
+                        CommonModule.Rvv(CommonModule.Num) = corner
 
                     ElseIf txtBXV = "" And txtBYV <> "" Then
                         csx = 0
@@ -151,7 +151,7 @@ Partial Public Class FormProfileR
                         CommonModule.Num = CommonModule.Num + 1
                         CommonModule.Xvv(CommonModule.Num) = bax + (cvy - bay) / Math.Tan(crot)
                         CommonModule.Yvv(CommonModule.Num) = cvy
-                        CommonModule.Rvv(CommonModule.Num) = prov
+                        CommonModule.Rvv(CommonModule.Num) = corner
 
                     ElseIf txtBXV <> "" And txtBYV = "" Then
                         csx = txtBXV
@@ -163,7 +163,7 @@ Partial Public Class FormProfileR
                         CommonModule.Num = CommonModule.Num + 1
                         CommonModule.Xvv(CommonModule.Num) = bax + (cvy - bay) / Math.Tan(crot)
                         CommonModule.Yvv(CommonModule.Num) = cvy
-                        CommonModule.Rvv(CommonModule.Num) = prov
+                        CommonModule.Rvv(CommonModule.Num) = corner
 
                     Else
                         If CommonModule.English Then
@@ -195,11 +195,11 @@ Partial Public Class FormProfileR
                         DataGridView1.Item(10, i).Value = 9
                         ' In this type BXV and BYV are a point on the second line, not offsets
                         ' from the base.
-                        B2ang2 = txtAng2
-                        B2ang = B2ang2 * Math.PI / 180
+                        cang2 = txtAng2
+                        crot2 = cang2 * Math.PI / 180
                         ' The two angles are compared in degrees as directions, so 0 and 180 are the
                         ' same line.
-                        If Math.Abs(Math.IEEERemainder(cang - B2ang2, 180)) < 1 Then
+                        If Math.Abs(Math.IEEERemainder(cang - cang2, 180)) < 1 Then
                             If CommonModule.English Then
                                 MsgBox("Difference of Angle1 and Angle2 is less than 1 degree.", MsgBoxStyle.OkOnly, "Error!")
                             Else
@@ -213,11 +213,11 @@ Partial Public Class FormProfileR
                         ' slope. This only sets the direction for Intsec.
                         bpx = cbx + 100
                         bpy = cby + 100 * Math.Tan(crot)
-                        onBl = New Line(cbx, cby, bpx, bpy)
+                        line1 = New Line(cbx, cby, bpx, bpy)
                         bpx = csx + 100
-                        bpy = csy + 100 * Math.Tan(B2ang)
-                        onAll = New Line(csx, csy, bpx, bpy)
-                        onBl.Intsec(onAll, sol, col, tdst, tang)
+                        bpy = csy + 100 * Math.Tan(crot2)
+                        line2 = New Line(csx, csy, bpx, bpy)
+                        line1.Intsec(line2, sol, col, d1, d2)
                         ' A col value of 0 is taken to mean that no intersection was found.
                         If col = 0 Then
                             If CommonModule.English Then
@@ -230,13 +230,13 @@ Partial Public Class FormProfileR
                         End If
                         CommonModule.Xvv(CommonModule.Num) = sol.X
                         CommonModule.Yvv(CommonModule.Num) = sol.Y
-                        CommonModule.Rvv(CommonModule.Num) = prov
+                        CommonModule.Rvv(CommonModule.Num) = corner
                     Else
                         DataGridView1.Item(10, i).Value = 4
                         ' For example, base (10,0), angle 90 and offsets (5,0) give (10,5).
                         CommonModule.Xvv(CommonModule.Num) = cbx + csx * Math.Cos(crot) - csy * Math.Sin(crot)
                         CommonModule.Yvv(CommonModule.Num) = cby + csx * Math.Sin(crot) + csy * Math.Cos(crot)
-                        CommonModule.Rvv(CommonModule.Num) = prov
+                        CommonModule.Rvv(CommonModule.Num) = corner
                     End If
 
                 End If
