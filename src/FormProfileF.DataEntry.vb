@@ -213,7 +213,7 @@ Partial Public Class FormProfileF
             Exit Sub
         End If
         '確認表示
-        Dim FileNo As Integer
+        Dim ret As Integer
         '荒取りＮＣファイルチェック
         If System.IO.File.Exists(FilePath) = False Then
             If English Then
@@ -226,8 +226,8 @@ Partial Public Class FormProfileF
         ' The figure is plotted before the NC file. When ncplotC returns 1, the dialog is not
         ' shown.
         ZukeiPlot()
-        FileNo = ncplotC(FilePath)
-        If FileNo = 1 Then 'エラーによるＮＧ
+        ret = ncplotC(FilePath)
+        If ret = 1 Then 'エラーによるＮＧ
             If English Then
                 MessageBox.Show("Ther is an Error. and Can't Display.", "Confirmation")
             Else
@@ -247,7 +247,7 @@ Partial Public Class FormProfileF
             Exit Sub
         End If
         '確認表示
-        Dim FileNo As Integer
+        Dim ret As Integer
         '確認ＮＣファイルチェック
         If System.IO.File.Exists(FilePath3) = False Then
             If English Then
@@ -258,8 +258,8 @@ Partial Public Class FormProfileF
             Exit Sub
         End If
         ZukeiPlot()
-        FileNo = ncplotC(FilePath3)
-        If FileNo = 1 Then 'エラーによるＮＧ
+        ret = ncplotC(FilePath3)
+        If ret = 1 Then 'エラーによるＮＧ
             If English Then
                 MessageBox.Show("Ther is an Error. and Can't Display.", "Confirmation")
             Else
@@ -277,7 +277,7 @@ Partial Public Class FormProfileF
         Try
             Dim a() As String
             Dim j As Integer
-            Dim sue As Double
+            Dim UnitHosei As Double
 
             Dim FormD As New DialogData
             If FormD.ShowDialog() = System.Windows.Forms.DialogResult.Cancel Then
@@ -328,12 +328,12 @@ Partial Public Class FormProfileF
                 ' The scale passed to GetData: DataUnit 2 gives 0.001, DataUnit 3 gives 0.01, and
                 ' any other value gives 1.
                 If DataUnit = 2 Then
-                    sue = 0.001
+                    UnitHosei = 0.001
                 Else
                     If DataUnit = 3 Then
-                        sue = 0.01
+                        UnitHosei = 0.01
                     Else
-                        sue = 1
+                        UnitHosei = 1
                     End If
                 End If
                 ' As in DataMode 1, this starts at RowCount - 1, so the NC points are added after
@@ -342,7 +342,7 @@ Partial Public Class FormProfileF
                 Do
                     tmp = Ssr.ReadLine
                     If tmp Is Nothing Then Exit Do
-                    If GetData(sue, NCflag, tmp, 2, [out]) = False Then Continue Do
+                    If GetData(UnitHosei, NCflag, tmp, 2, [out]) = False Then Continue Do
                     ' Points where both X and Y are 0 are skipped. Lines that GetData rejects are
                     ' skipped as well.
                     If [out](1) = 0 And [out](2) = 0 Then Continue Do
@@ -401,10 +401,9 @@ Partial Public Class FormProfileF
 
     Private Sub btnInsert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInsert.Click
         Dim row As Integer = DataGridView1.CurrentCell.RowIndex
-        Dim vl As Object = "0"
         ' Inserts a new row above the current one, with "0" in the No column and the other cells
         ' empty.
-        DataGridView1.Rows.Insert(row, New Object() {vl})
+        DataGridView1.Rows.Insert(row, "0")
     End Sub
 
     Private Sub btnCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCopy.Click
@@ -474,7 +473,7 @@ Partial Public Class FormProfileF
 
     Private Sub BtnTimeA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnTimeA.Click
         Dim Frmdata As New FormNcTime
-        Dim FileNo As Integer
+        Dim ret As Integer
         ' analysis(0) must succeed, and FilePath must exist, before the machining time is
         ' computed.
         If analysis(0) = False Then
@@ -492,8 +491,8 @@ Partial Public Class FormProfileF
         ' Pmd(3) is set from RapidZ before GetNcTime runs. GetNcTime returning 1 means the time
         ' cannot be shown.
         Pmd(3) = RapidZ
-        FileNo = GetNcTime(FilePath)
-        If FileNo = 1 Then 'エラーによるＮＧ
+        ret = GetNcTime(FilePath)
+        If ret = 1 Then 'エラーによるＮＧ
             If English Then
                 MessageBox.Show("Ther is an Error. and Can't Excecute.", "Confirmation")
             Else

@@ -365,13 +365,11 @@ Partial Public Class FormProfileFC
 
     Private Sub btnInsert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInsert.Click
         Dim rowno As Integer
-        Dim buf As Object
 
         ' Inserts above the current row. Only the No column gets "0", and the other cells stay
         ' empty.
         rowno = DataGridView1.CurrentCell.RowIndex
-        buf = "0"
-        DataGridView1.Rows.Insert(rowno, buf)
+        DataGridView1.Rows.Insert(rowno, "0")
     End Sub
 
     Private Sub btnCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCopy.Click

@@ -272,7 +272,7 @@ Partial Public Class FormProfileR
             DefFileName = OpenFileDialog1.FileName
 
             Ssr = New System.IO.StreamReader(DefFileName)
-            Dim buflen As String    '各行を読み込む一時変数
+            Dim dataLine As String    '各行を読み込む一時変数
             Dim itms() As String
             Dim n As Integer
             Dim StartRow As Integer = DataGridView1.RowCount - 1
@@ -282,10 +282,10 @@ Partial Public Class FormProfileR
             ' as NC text.
             If DataMode = 1 Then   'データ形式「EasyMill」
                 Do
-                    buflen = Ssr.ReadLine
-                    If buflen Is Nothing Then Exit Do
+                    dataLine = Ssr.ReadLine
+                    If dataLine Is Nothing Then Exit Do
 
-                    itms = buflen.Split("|"c)
+                    itms = dataLine.Split("|"c)
                     DataGridView1.Rows.Add()
                     DataGridView1(0, n).Value = itms(0)
                     DataGridView1(1, n).Value = itms(1)
@@ -386,9 +386,7 @@ Partial Public Class FormProfileR
         Dim GridRow As Integer
         ' Requires a current cell. The new row goes above it, with only column 0 set to "0".
         GridRow = DataGridView1.CurrentCell.RowIndex
-        Dim x2 As Object
-        x2 = "0"
-        DataGridView1.Rows.Insert(GridRow, x2)
+        DataGridView1.Rows.Insert(GridRow, "0")
     End Sub
 
     Private Sub btnCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCopy.Click

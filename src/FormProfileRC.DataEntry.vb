@@ -456,8 +456,7 @@ Partial Public Class FormProfileRC
     ''' </summary>
     Private Sub btnInsert_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnInsert.Click
         Dim cy As Integer = DataGridView1.CurrentCell.RowIndex
-        Dim i1 As Object = "0"
-        DataGridView1.Rows.Insert(cy, i1)
+        DataGridView1.Rows.Insert(cy, "0")
     End Sub
     ''' <summary>
     ''' Only columns 1 to 9 are copied; No and Type stay with the original row. The txt fields are
