@@ -40,8 +40,9 @@ Partial Public Class FormProfileFC
     Private OrgColorB As Color
 
     ''' <summary>
-    ''' Every WithEvents field above starts as Nothing. This constructor assigns them only through
-    ''' InitializeComponent, so that call must come before any member uses a control.
+    ''' Every WithEvents field of the designer files starts as Nothing. This constructor assigns
+    ''' them only through InitializeComponent, so that call must come before any member uses a
+    ''' control.
     ''' </summary>
     Public Sub New()
         InitializeComponent()

@@ -38,9 +38,9 @@ Partial Public Class FormProfileR
     Dim OrgColorB As Color
 
     ''' <summary>
-    ''' InitializeComponent creates every WithEvents control declared above. Until it returns, each
-    ''' of those fields is Nothing, so any setup code that reads or writes a control must come after
-    ''' this call.
+    ''' InitializeComponent creates every WithEvents control the designer files declare. Until it
+    ''' returns, each of those fields is Nothing, so any setup code that reads or writes a control
+    ''' must come after this call.
     ''' </summary>
     Public Sub New()
         InitializeComponent()
