@@ -8,7 +8,7 @@ Partial Public Class FormProfileF
     ''' columns (1 to 3) are written for the new rows.
     ''' </summary>
     Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click
-        Dim F As New FormTranse
+        Dim frmT As New FormTranse
         ' Indices 1 to Num are used, so modes 1 to 4 need Num of at most 100.
         Dim XX(100) As Double
         Dim YY(100) As Double
@@ -16,7 +16,7 @@ Partial Public Class FormProfileF
 
         analysis2(1)
         SelectFlag = 0
-        F.ShowDialog()
+        frmT.ShowDialog()
         ' Restore is checked before the Num test, so it still works when the table has no points.
         If SelectFlag = 10 Then  'Restore2
             restore()
@@ -275,29 +275,29 @@ Partial Public Class FormProfileF
 
 
             Ssr = New StreamReader(Curdr & "\EasyProBackup2")
-            Dim aa As String, bb() As String
+            Dim dataLine As String, itms() As String
             Dim K As Integer
             K = 0
             ' The grid is cleared before reading. If a line has fewer than 11 fields, the catch
             ' runs and only the rows read so far remain.
             DataGridView1.Rows.Clear()
             Do
-                aa = Ssr.ReadLine()
-                If aa Is Nothing Then Exit Do
-                bb = aa.Split(New Char() {"|"c})
+                dataLine = Ssr.ReadLine()
+                If dataLine Is Nothing Then Exit Do
+                itms = dataLine.Split(New Char() {"|"c})
 
                 DataGridView1.Rows.Add()
-                DataGridView1.Item(0, K).Value = bb(0)  'No
-                DataGridView1.Item(1, K).Value = bb(1)  'XV
-                DataGridView1.Item(2, K).Value = bb(2)  'YV
-                DataGridView1.Item(3, K).Value = bb(3)  'R
-                DataGridView1.Item(4, K).Value = bb(4)  'BX
-                DataGridView1.Item(5, K).Value = bb(5)  'BY
-                DataGridView1.Item(6, K).Value = bb(6)  'Ang1
-                DataGridView1.Item(7, K).Value = bb(7)  'BXV
-                DataGridView1.Item(8, K).Value = bb(8)  'BYV
-                DataGridView1.Item(9, K).Value = bb(9)  'Ang2
-                DataGridView1.Item(10, K).Value = bb(10)  'TYPE
+                DataGridView1.Item(0, K).Value = itms(0)  'No
+                DataGridView1.Item(1, K).Value = itms(1)  'XV
+                DataGridView1.Item(2, K).Value = itms(2)  'YV
+                DataGridView1.Item(3, K).Value = itms(3)  'R
+                DataGridView1.Item(4, K).Value = itms(4)  'BX
+                DataGridView1.Item(5, K).Value = itms(5)  'BY
+                DataGridView1.Item(6, K).Value = itms(6)  'Ang1
+                DataGridView1.Item(7, K).Value = itms(7)  'BXV
+                DataGridView1.Item(8, K).Value = itms(8)  'BYV
+                DataGridView1.Item(9, K).Value = itms(9)  'Ang2
+                DataGridView1.Item(10, K).Value = itms(10)  'TYPE
                 K = K + 1
 
             Loop

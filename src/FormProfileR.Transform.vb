@@ -291,8 +291,8 @@ Partial Public Class FormProfileR
     ''' </summary>
     Private Sub restore()      ' 2 / 2 Backup or Restore
 
-        Dim sr As String
-        Dim sra() As String
+        Dim dataLine As String
+        Dim itms() As String
 
         Dim i As Integer
 
@@ -317,24 +317,24 @@ Partial Public Class FormProfileR
 
             Do
 
-                sr = Ssr.ReadLine
-                If sr Is Nothing Then Exit Do
+                dataLine = Ssr.ReadLine
+                If dataLine Is Nothing Then Exit Do
                 ' Each line needs at least 11 fields. A shorter line raises an error that is
                 ' caught below, and the rows read before it stay in the grid.
-                sra = sr.Split(CChar("|"))
+                itms = dataLine.Split("|"c)
 
                 DataGridView1.Rows.Add()
-                DataGridView1.Item(0, i).Value = sra(0)
-                DataGridView1.Item(1, i).Value = sra(1)
-                DataGridView1.Item(2, i).Value = sra(2)
-                DataGridView1.Item(3, i).Value = sra(3)
-                DataGridView1.Item(4, i).Value = sra(4)
-                DataGridView1.Item(5, i).Value = sra(5)
-                DataGridView1.Item(6, i).Value = sra(6)
-                DataGridView1.Item(7, i).Value = sra(7)
-                DataGridView1.Item(8, i).Value = sra(8)
-                DataGridView1.Item(9, i).Value = sra(9)
-                DataGridView1.Item(10, i).Value = sra(10)
+                DataGridView1.Item(0, i).Value = itms(0)
+                DataGridView1.Item(1, i).Value = itms(1)
+                DataGridView1.Item(2, i).Value = itms(2)
+                DataGridView1.Item(3, i).Value = itms(3)
+                DataGridView1.Item(4, i).Value = itms(4)
+                DataGridView1.Item(5, i).Value = itms(5)
+                DataGridView1.Item(6, i).Value = itms(6)
+                DataGridView1.Item(7, i).Value = itms(7)
+                DataGridView1.Item(8, i).Value = itms(8)
+                DataGridView1.Item(9, i).Value = itms(9)
+                DataGridView1.Item(10, i).Value = itms(10)
 
                 i = i + 1
 

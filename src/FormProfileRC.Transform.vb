@@ -190,9 +190,9 @@ Partial Public Class FormProfileRC
     End Sub
 
     Private Sub restore()
-        Dim temp As String
+        Dim dataLine As String
         Dim row As Integer
-        Dim cut() As String
+        Dim itms() As String
 
         Try
             If File.Exists(Curdr & "\EasyProBackup") = False Then
@@ -208,23 +208,23 @@ Partial Public Class FormProfileRC
             row = 0
             DataGridView1.Rows.Clear()
             Do
-                temp = Ssr.ReadLine()
-                If temp Is Nothing Then Exit Do
-                cut = temp.Split(New Char() {CChar("|")})
+                dataLine = Ssr.ReadLine()
+                If dataLine Is Nothing Then Exit Do
+                itms = dataLine.Split("|"c)
                 DataGridView1.Rows.Add()
                 ' Each line needs at least eleven fields; a shorter line throws, and the grid
                 ' stays partly filled because it was cleared first.
-                DataGridView1.Item(0, row).Value = cut(0)
-                DataGridView1.Item(1, row).Value = cut(1)
-                DataGridView1.Item(2, row).Value = cut(2)
-                DataGridView1.Item(3, row).Value = cut(3)
-                DataGridView1.Item(4, row).Value = cut(4)
-                DataGridView1.Item(5, row).Value = cut(5)
-                DataGridView1.Item(6, row).Value = cut(6)
-                DataGridView1.Item(7, row).Value = cut(7)
-                DataGridView1.Item(8, row).Value = cut(8)
-                DataGridView1.Item(9, row).Value = cut(9)
-                DataGridView1.Item(10, row).Value = cut(10)
+                DataGridView1.Item(0, row).Value = itms(0)
+                DataGridView1.Item(1, row).Value = itms(1)
+                DataGridView1.Item(2, row).Value = itms(2)
+                DataGridView1.Item(3, row).Value = itms(3)
+                DataGridView1.Item(4, row).Value = itms(4)
+                DataGridView1.Item(5, row).Value = itms(5)
+                DataGridView1.Item(6, row).Value = itms(6)
+                DataGridView1.Item(7, row).Value = itms(7)
+                DataGridView1.Item(8, row).Value = itms(8)
+                DataGridView1.Item(9, row).Value = itms(9)
+                DataGridView1.Item(10, row).Value = itms(10)
                 row = row + 1
             Loop
             Ssr.Close()
