@@ -9,25 +9,25 @@ Partial Public Class FormProfileRC
     ''' Rvv(i) gives the corner type at vertex i.
     ''' </summary>
     Private Sub btnExe_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnExe.Click
-        Dim L As New Line
-        Dim L1 As New Line
-        Dim L2 As New Line
-        Dim L3 As Line
-        Dim L17 As New Line
-        Dim L18 As New Line
-        Dim pt As New Pnt
-        Dim pt1 As New Pnt
-        Dim pt2 As Pnt
-        Dim pt14 As Pnt
-        Dim pt15 As New Pnt
-        Dim pt16 As New Pnt
-        Dim A9 As New Arc
-        Dim A10 As New Arc
-        Dim A11 As New Arc
+        Dim WorkLine As New Line
+        Dim Seg1 As New Line
+        Dim Seg2 As New Line
+        Dim Seg3 As Line
+        Dim PathLine1 As New Line
+        Dim PathLine2 As New Line
+        Dim ApproachPt As New Pnt
+        Dim PathEndPt As New Pnt
+        Dim ExitPt As Pnt
+        Dim CornerPt As Pnt
+        Dim ArcStartPt As New Pnt
+        Dim ArcEndPt As New Pnt
+        Dim LeadInArc As New Arc
+        Dim LeadOutArc As New Arc
+        Dim CornerArc As New Arc
 
-        Dim i, h, Side As Integer, Z As Double, N, O As Double, P, Q As Double
-        Dim R As Double
-        Dim AA As String = ""
+        Dim i, Flg, Side As Integer, FilletR As Double, ChordLen, CurZ As Double, Dist1, Dist2 As Double
+        Dim OffsetDist As Double
+        Dim ArcCmd As String = ""
         Try
 
             ' Nothing is written when analysis(1) returns False.
@@ -72,150 +72,150 @@ Partial Public Class FormProfileRC
 
             ' The tool centre runs at the tool radius plus the stock left on, measured from the
             ' contour. Every offset below uses side 1 at this distance.
-            R = CutR + Nokoshi
-            L1 = New Line(Xvv(1), Yvv(1), Xvv(2), Yvv(2))      '0-1 mase seigen lineNo1
-            L17 = L1.Para(1, R)
+            OffsetDist = CutR + Nokoshi
+            Seg1 = New Line(Xvv(1), Yvv(1), Xvv(2), Yvv(2))      '0-1 mase seigen lineNo1
+            PathLine1 = Seg1.Para(1, OffsetDist)
             ' With APflag 1, the approach point extends the first segment back by APLeng.
             ' Otherwise it is the absolute APX, APY.
             If APflag = 1 Then
-                L = L1.Para(1, APLeng)
-                pt = L.SP
+                WorkLine = Seg1.Para(1, APLeng)
+                ApproachPt = WorkLine.SP
             Else
-                pt = New Pnt(APX, APY)
+                ApproachPt = New Pnt(APX, APY)
             End If
             If ARCflag1 = 1 Then
-                ' The lead-in arc centre lies APR from the first segment. Its radius APR - R makes
+                ' The lead-in arc centre lies APR from the first segment. Its radius APR - OffsetDist makes
                 ' the arc end on the start of the tool-centre line, and it starts 45 degrees back
                 ' from there.
-                L = L1.Para(1, APR)   '0-1 mase no owari kara R no point wo motomete
-                A9.Cpt = L.SP
-                A9.R = APR - R
-                A9.Hko = 3
-                A9.Ept = L17.SP    'Line Vart start point
-                A9.Spt = A9.Cpt.Rot(A9.Ept, -45.0#)   'Vart arc start point
+                WorkLine = Seg1.Para(1, APR)   '0-1 mase no owari kara R no point wo motomete
+                LeadInArc.Cpt = WorkLine.SP
+                LeadInArc.R = APR - OffsetDist
+                LeadInArc.Hko = 3
+                LeadInArc.Ept = PathLine1.SP    'Line Vart start point
+                LeadInArc.Spt = LeadInArc.Cpt.Rot(LeadInArc.Ept, -45.0#)   'Vart arc start point
             Else
-                A9.Ept = L17.SP
+                LeadInArc.Ept = PathLine1.SP
             End If
-            L1 = New Line(Xvv(Num - 1), Yvv(Num - 1), Xvv(Num), Yvv(Num))      'End-(end-1) mase seigen lineNo2
-            L18 = L1.Para(1, R)
-            pt1 = L18.EP
+            Seg1 = New Line(Xvv(Num - 1), Yvv(Num - 1), Xvv(Num), Yvv(Num))      'End-(end-1) mase seigen lineNo2
+            PathLine2 = Seg1.Para(1, OffsetDist)
+            PathEndPt = PathLine2.EP
             ' With ESflag 1, the exit point extends the last segment by ESLeng. Otherwise it is
             ' the absolute ESX, ESY.
             If ESflag = 1 Then
-                L = L1.Para(1, ESLeng)
-                pt2 = L.EP
+                WorkLine = Seg1.Para(1, ESLeng)
+                ExitPt = WorkLine.EP
             Else
-                pt2 = New Pnt(ESX, ESY)
+                ExitPt = New Pnt(ESX, ESY)
             End If
             If ARCflag2 = 1 Then
                 ' The lead-out mirrors the lead-in. It starts at the end of the last tool-centre
                 ' line and turns 45 degrees forward.
-                L = L1.Para(1, ESR)
-                A10.Cpt = L.EP
-                A10.R = ESR - R
-                A10.Hko = 3
-                A10.Spt = L18.EP  'Line Vart end point
-                A10.Ept = A10.Cpt.Rot(A10.Spt, 45.0#)   'Vart arc end point
+                WorkLine = Seg1.Para(1, ESR)
+                LeadOutArc.Cpt = WorkLine.EP
+                LeadOutArc.R = ESR - OffsetDist
+                LeadOutArc.Hko = 3
+                LeadOutArc.Spt = PathLine2.EP  'Line Vart end point
+                LeadOutArc.Ept = LeadOutArc.Cpt.Rot(LeadOutArc.Spt, 45.0#)   'Vart arc end point
             Else
-                A10.Spt = L18.EP
+                LeadOutArc.Spt = PathLine2.EP
             End If
 
-            Dim F As Double
-            F = RoughH - ZDepth
-            O = Math.Max(RoughH - Pitch, F)
-            Do While (O >= F)
+            Dim TTEndZ As Double
+            TTEndZ = RoughH - ZDepth
+            CurZ = Math.Max(RoughH - Pitch, TTEndZ)
+            Do While (CurZ >= TTEndZ)
                 ' Only the first pass, or every pass when ReturnHeight is 1, starts with a rapid
                 ' to the approach point. Otherwise the tool is still at the last depth and feeds
                 ' back to it.
-                If O = Math.Max(RoughH - Pitch, F) Or ReturnHeight = 1 Then
-                    swr.WriteLine("G00X" & Format(pt.X, "0.000") & "Y" & Format(pt.Y, "0.000"))
-                    ' The tool descends to the previous level, O + Pitch. When ZFchange is set it
-                    ' rapids only to O + ZFchange and feeds the rest of the way.
+                If CurZ = Math.Max(RoughH - Pitch, TTEndZ) Or ReturnHeight = 1 Then
+                    swr.WriteLine("G00X" & Format(ApproachPt.X, "0.000") & "Y" & Format(ApproachPt.Y, "0.000"))
+                    ' The tool descends to the previous level, CurZ + Pitch. When ZFchange is set it
+                    ' rapids only to CurZ + ZFchange and feeds the rest of the way.
                     If ZFchange = 0 Then
-                        swr.WriteLine("G00Z" & Format(O + Pitch, "0.000"))
+                        swr.WriteLine("G00Z" & Format(CurZ + Pitch, "0.000"))
                     Else
-                        swr.WriteLine("G00Z" & Format(O + ZFchange, "0.000"))
-                        swr.WriteLine("G01Z" & Format(O + Pitch, "0.000"))
+                        swr.WriteLine("G00Z" & Format(CurZ + ZFchange, "0.000"))
+                        swr.WriteLine("G01Z" & Format(CurZ + Pitch, "0.000"))
                     End If
                 Else
-                    swr.WriteLine("G01X" & Format(pt.X, "0.000") & "Y" & Format(pt.Y, "0.000"))
+                    swr.WriteLine("G01X" & Format(ApproachPt.X, "0.000") & "Y" & Format(ApproachPt.Y, "0.000"))
                 End If
-                swr.WriteLine("(--- Z " & Format(O, "0.000") & " ---)")
+                swr.WriteLine("(--- Z " & Format(CurZ, "0.000") & " ---)")
                 i = 1
                 Do While i <= Num
                     If i = 1 Then
                         If ARCflag1 = 1 Then
-                            ' This first cutting move carries Z, so the descent to depth O happens
+                            ' This first cutting move carries Z, so the descent to depth CurZ happens
                             ' during the move to the lead-in start.
-                            swr.WriteLine("G01X" & Format(A9.Spt.X, "0.000") & "Y" & Format(A9.Spt.Y, "0.000") & "Z" & Format(O, "0.000"))
-                            swr.WriteLine("G03X" & Format(A9.Ept.X, "0.000") & "Y" & Format(A9.Ept.Y, "0.000") & "I" & Format(A9.Cpt.X - A9.Spt.X, "0.000") & "J" & Format(A9.Cpt.Y - A9.Spt.Y, "0.000"))
+                            swr.WriteLine("G01X" & Format(LeadInArc.Spt.X, "0.000") & "Y" & Format(LeadInArc.Spt.Y, "0.000") & "Z" & Format(CurZ, "0.000"))
+                            swr.WriteLine("G03X" & Format(LeadInArc.Ept.X, "0.000") & "Y" & Format(LeadInArc.Ept.Y, "0.000") & "I" & Format(LeadInArc.Cpt.X - LeadInArc.Spt.X, "0.000") & "J" & Format(LeadInArc.Cpt.Y - LeadInArc.Spt.Y, "0.000"))
                         Else
-                            swr.WriteLine("G01X" & Format(A9.Ept.X, "0.000") & "Y" & Format(A9.Ept.Y, "0.000") & "Z" & Format(O, "0.000"))
+                            swr.WriteLine("G01X" & Format(LeadInArc.Ept.X, "0.000") & "Y" & Format(LeadInArc.Ept.Y, "0.000") & "Z" & Format(CurZ, "0.000"))
                         End If
                     ElseIf i = Num Then
-                        ' pt1 is the end of the last offset line, set by the previous vertex.
-                        swr.WriteLine("G01X" & Format(pt1.X, "0.000") & "Y" & Format(pt1.Y, "0.000"))
+                        ' PathEndPt is the end of the last offset line, set by the previous vertex.
+                        swr.WriteLine("G01X" & Format(PathEndPt.X, "0.000") & "Y" & Format(PathEndPt.Y, "0.000"))
                     Else
-                        L1 = New Line(Xvv(i - 1), Yvv(i - 1), Xvv(i), Yvv(i))
-                        L2 = New Line(Xvv(i), Yvv(i), Xvv(i + 1), Yvv(i + 1))
-                        L17 = L1.Para(1, R)
-                        L18 = L2.Para(1, R)
+                        Seg1 = New Line(Xvv(i - 1), Yvv(i - 1), Xvv(i), Yvv(i))
+                        Seg2 = New Line(Xvv(i), Yvv(i), Xvv(i + 1), Yvv(i + 1))
+                        PathLine1 = Seg1.Para(1, OffsetDist)
+                        PathLine2 = Seg2.Para(1, OffsetDist)
                         If Rvv(i) = 0 Then
-                            pt14 = L17.EP
-                            L17.Intsec(L18, pt14, h, P, Q)
-                            swr.WriteLine("G01X" & Format(pt14.X, "0.000") & "Y" & Format(pt14.Y, "0.000"))
+                            CornerPt = PathLine1.EP
+                            PathLine1.Intsec(PathLine2, CornerPt, Flg, Dist1, Dist2)
+                            swr.WriteLine("G01X" & Format(CornerPt.X, "0.000") & "Y" & Format(CornerPt.Y, "0.000"))
                         ElseIf Rvv(i) > 0 Then
-                            Z = Rvv(i)
-                            pt14 = New Pnt(Xvv(i + 1), Yvv(i + 1))
-                            ' RorL gives the side of the next vertex against L1, so the turn
+                            FilletR = Rvv(i)
+                            CornerPt = New Pnt(Xvv(i + 1), Yvv(i + 1))
+                            ' RorL gives the side of the next vertex against Seg1, so the turn
                             ' direction picks the offset side and G03 or G02. A result of 0 means
                             ' no turn, so the path is a straight move to the end of the offset
                             ' line.
-                            Side = L1.RorL(pt14)
+                            Side = Seg1.RorL(CornerPt)
                             If Side = 0 Then
-                                swr.WriteLine("G01X" & Format(L17.EP.X, "0.000") & "Y" & Format(L17.EP.Y, "0.000"))
+                                swr.WriteLine("G01X" & Format(PathLine1.EP.X, "0.000") & "Y" & Format(PathLine1.EP.Y, "0.000"))
                             Else
                                 If Side = 1 Then
-                                    L = L1.Para(1, Z)
-                                    L2 = L2.Para(1, Z)
-                                    AA = "G03X"
+                                    WorkLine = Seg1.Para(1, FilletR)
+                                    Seg2 = Seg2.Para(1, FilletR)
+                                    ArcCmd = "G03X"
                                 ElseIf Side = 2 Then
-                                    L = L1.Para(2, Z)
-                                    L2 = L2.Para(2, Z)
-                                    AA = "G02X"
+                                    WorkLine = Seg1.Para(2, FilletR)
+                                    Seg2 = Seg2.Para(2, FilletR)
+                                    ArcCmd = "G02X"
                                 End If
-                                ' The lines offset by the fillet radius Z cross at the fillet
-                                ' centre. Projecting that centre onto the tool-centre lines L17
-                                ' and L18 gives the arc's entry and exit points.
-                                L.Intsec(L2, pt14, h, P, Q)
-                                L17.Perpen(pt14, pt15, P)
-                                L18.Perpen(pt14, pt16, Q)
-                                N = pt15.Leng(pt16)
-                                swr.WriteLine("G01X" & Format(pt15.X, "0.000") & "Y" & Format(pt15.Y, "0.000"))
+                                ' The lines offset by the fillet radius FilletR cross at the fillet
+                                ' centre. Projecting that centre onto the tool-centre lines PathLine1
+                                ' and PathLine2 gives the arc's entry and exit points.
+                                WorkLine.Intsec(Seg2, CornerPt, Flg, Dist1, Dist2)
+                                PathLine1.Perpen(CornerPt, ArcStartPt, Dist1)
+                                PathLine2.Perpen(CornerPt, ArcEndPt, Dist2)
+                                ChordLen = ArcStartPt.Leng(ArcEndPt)
+                                swr.WriteLine("G01X" & Format(ArcStartPt.X, "0.000") & "Y" & Format(ArcStartPt.Y, "0.000"))
                                 ' Arcs shorter than the 0.001 output resolution are dropped,
                                 ' because their start and end would print as the same point.
-                                If N > 0.001 Then
-                                    swr.WriteLine(AA & Format(pt16.X, "0.000") & "Y" & Format(pt16.Y, "0.000") & "I" & Format(pt14.X - pt15.X, "0.000") & "J" & Format(pt14.Y - pt15.Y, "0.000"))
+                                If ChordLen > 0.001 Then
+                                    swr.WriteLine(ArcCmd & Format(ArcEndPt.X, "0.000") & "Y" & Format(ArcEndPt.Y, "0.000") & "I" & Format(CornerPt.X - ArcStartPt.X, "0.000") & "J" & Format(CornerPt.Y - ArcStartPt.Y, "0.000"))
                                 End If
                             End If
                         ElseIf Rvv(i) < 0 Then
                             If Rvv(i) = Rvv(i + 1) And i + 1 < Num Then
-                                L3 = New Line(Xvv(i + 1), Yvv(i + 1), Xvv(i + 2), Yvv(i + 2))
-                                L18 = L3.Para(1, R)
+                                Seg3 = New Line(Xvv(i + 1), Yvv(i + 1), Xvv(i + 2), Yvv(i + 2))
+                                PathLine2 = Seg3.Para(1, OffsetDist)
                                 ' Two neighbouring vertices with the same negative Rvv mark one
-                                ' arc tangent to three lines, L1, L2 and L3. L18 is moved to the
-                                ' offset of L3, so the exit point and pt1 lie on the line after
+                                ' arc tangent to three lines, Seg1, Seg2 and Seg3. PathLine2 is moved to the
+                                ' offset of Seg3, so the exit point and PathEndPt lie on the line after
                                 ' the arc.
-                                If L1.Arc3Line(L2, L3, A11) Then
-                                    L17.Perpen(A11.Cpt, pt15, P)
-                                    L18.Perpen(A11.Cpt, pt16, Q)
-                                    N = pt15.Leng(pt16)
-                                    swr.WriteLine("G01X" & Format(pt15.X, "0.000") & "Y" & Format(pt15.Y, "0.000"))
-                                    If N > 0.001 Then
-                                        If A11.Hko = 3 Then
-                                            swr.WriteLine("G03X" & Format(pt16.X, "0.000") & "Y" & Format(pt16.Y, "0.000") & "I" & Format(A11.Cpt.X - pt15.X, "0.000") & "J" & Format(A11.Cpt.Y - pt15.Y, "0.000"))
+                                If Seg1.Arc3Line(Seg2, Seg3, CornerArc) Then
+                                    PathLine1.Perpen(CornerArc.Cpt, ArcStartPt, Dist1)
+                                    PathLine2.Perpen(CornerArc.Cpt, ArcEndPt, Dist2)
+                                    ChordLen = ArcStartPt.Leng(ArcEndPt)
+                                    swr.WriteLine("G01X" & Format(ArcStartPt.X, "0.000") & "Y" & Format(ArcStartPt.Y, "0.000"))
+                                    If ChordLen > 0.001 Then
+                                        If CornerArc.Hko = 3 Then
+                                            swr.WriteLine("G03X" & Format(ArcEndPt.X, "0.000") & "Y" & Format(ArcEndPt.Y, "0.000") & "I" & Format(CornerArc.Cpt.X - ArcStartPt.X, "0.000") & "J" & Format(CornerArc.Cpt.Y - ArcStartPt.Y, "0.000"))
                                         Else
-                                            swr.WriteLine("G02X" & Format(pt16.X, "0.000") & "Y" & Format(pt16.Y, "0.000") & "I" & Format(A11.Cpt.X - pt15.X, "0.000") & "J" & Format(A11.Cpt.Y - pt15.Y, "0.000"))
+                                            swr.WriteLine("G02X" & Format(ArcEndPt.X, "0.000") & "Y" & Format(ArcEndPt.Y, "0.000") & "I" & Format(CornerArc.Cpt.X - ArcStartPt.X, "0.000") & "J" & Format(CornerArc.Cpt.Y - ArcStartPt.Y, "0.000"))
                                         End If
                                     End If
                                     ' Vertex i+1 is skipped because the three-line arc already
@@ -223,36 +223,36 @@ Partial Public Class FormProfileRC
                                     i += 1
                                 Else
                                     ' No arc fits the three lines, so the corner is cut sharp on the offsets.
-                                    L18 = L2.Para(1, R)
-                                    pt14 = L17.EP
-                                    L17.Intsec(L18, pt14, h, P, Q)
-                                    swr.WriteLine("G01X" & Format(pt14.X, "0.000") & "Y" & Format(pt14.Y, "0.000"))
+                                    PathLine2 = Seg2.Para(1, OffsetDist)
+                                    CornerPt = PathLine1.EP
+                                    PathLine1.Intsec(PathLine2, CornerPt, Flg, Dist1, Dist2)
+                                    swr.WriteLine("G01X" & Format(CornerPt.X, "0.000") & "Y" & Format(CornerPt.Y, "0.000"))
                                 End If
                             Else
                                 ' A negative Rvv with no matching neighbour is cut as a sharp
                                 ' corner.
-                                pt14 = L17.EP
-                                L17.Intsec(L18, pt14, h, P, Q)
-                                swr.WriteLine("G01X" & Format(pt14.X, "0.000") & "Y" & Format(pt14.Y, "0.000"))
+                                CornerPt = PathLine1.EP
+                                PathLine1.Intsec(PathLine2, CornerPt, Flg, Dist1, Dist2)
+                                swr.WriteLine("G01X" & Format(CornerPt.X, "0.000") & "Y" & Format(CornerPt.Y, "0.000"))
                             End If
                         End If
                         ' This is kept for the i = Num step, which finishes on this point.
-                        pt1 = L18.EP
+                        PathEndPt = PathLine2.EP
                     End If
                     i += 1
                 Loop
-                If ARCflag2 = 1 Then swr.WriteLine("G03X" & Format(A10.Ept.X, "0.000") & "Y" & Format(A10.Ept.Y, "0.000") & "I" & Format(A10.Cpt.X - A10.Spt.X, "0.000") & "J" & Format(A10.Cpt.Y - A10.Spt.Y, "0.000"))
-                swr.WriteLine("G01X" & Format(pt2.X, "0.000") & "Y" & Format(pt2.Y, "0.000"))
+                If ARCflag2 = 1 Then swr.WriteLine("G03X" & Format(LeadOutArc.Ept.X, "0.000") & "Y" & Format(LeadOutArc.Ept.Y, "0.000") & "I" & Format(LeadOutArc.Cpt.X - LeadOutArc.Spt.X, "0.000") & "J" & Format(LeadOutArc.Cpt.Y - LeadOutArc.Spt.Y, "0.000"))
+                swr.WriteLine("G01X" & Format(ExitPt.X, "0.000") & "Y" & Format(ExitPt.Y, "0.000"))
                 If ReturnHeight = 1 Then swr.WriteLine("G00Z" & Format(RapidZ, "0.000"))
-                ' Steps one Pitch while more than a Pitch remains, clamps the last pass to F, then
-                ' steps past F to end the loop. Example: RoughH 10, ZDepth 5, Pitch 2 gives passes
+                ' Steps one Pitch while more than a Pitch remains, clamps the last pass to TTEndZ, then
+                ' steps past TTEndZ to end the loop. Example: RoughH 10, ZDepth 5, Pitch 2 gives passes
                 ' at 8, 6 and 5.
-                If O - F - Pitch > 0.000001 Then
-                    O -= Pitch
-                ElseIf O = F Then
-                    O -= Pitch
+                If CurZ - TTEndZ - Pitch > 0.000001 Then
+                    CurZ -= Pitch
+                ElseIf CurZ = TTEndZ Then
+                    CurZ -= Pitch
                 Else
-                    O = F
+                    CurZ = TTEndZ
                 End If
             Loop
             ' With ReturnHeight 0 the tool stays at depth between passes, so it lifts only once,
@@ -286,97 +286,97 @@ Partial Public Class FormProfileRC
             swc.WriteLine("F" & Format(Feed, "0"))
             swc.WriteLine("M03")
             ' The check program makes one pass at RoughH itself rather than at RoughH - Pitch.
-            O = RoughH
-            swc.WriteLine("G00X" & Format(pt.X, "0.000") & "Y" & Format(pt.Y, "0.000"))
+            CurZ = RoughH
+            swc.WriteLine("G00X" & Format(ApproachPt.X, "0.000") & "Y" & Format(ApproachPt.Y, "0.000"))
             If ZFchange = 0 Then
-                swc.WriteLine("G00Z" & Format(O + Pitch, "0.000"))
+                swc.WriteLine("G00Z" & Format(CurZ + Pitch, "0.000"))
             Else
-                swc.WriteLine("G00Z" & Format(O + ZFchange, "0.000"))
-                swc.WriteLine("G01Z" & Format(O + Pitch, "0.000"))
+                swc.WriteLine("G00Z" & Format(CurZ + ZFchange, "0.000"))
+                swc.WriteLine("G01Z" & Format(CurZ + Pitch, "0.000"))
             End If
-            swc.WriteLine("(--- Z " & Format(O, "0.000") & " ---)")
+            swc.WriteLine("(--- Z " & Format(CurZ, "0.000") & " ---)")
             i = 1
             Do While i <= Num
                 If i = 1 Then
                     If ARCflag1 = 1 Then
-                        swc.WriteLine("G01X" & Format(A9.Spt.X, "0.000") & "Y" & Format(A9.Spt.Y, "0.000") & "Z" & Format(O, "0.000"))
-                        swc.WriteLine("G03X" & Format(A9.Ept.X, "0.000") & "Y" & Format(A9.Ept.Y, "0.000") & "I" & Format(A9.Cpt.X - A9.Spt.X, "0.000") & "J" & Format(A9.Cpt.Y - A9.Spt.Y, "0.000"))
+                        swc.WriteLine("G01X" & Format(LeadInArc.Spt.X, "0.000") & "Y" & Format(LeadInArc.Spt.Y, "0.000") & "Z" & Format(CurZ, "0.000"))
+                        swc.WriteLine("G03X" & Format(LeadInArc.Ept.X, "0.000") & "Y" & Format(LeadInArc.Ept.Y, "0.000") & "I" & Format(LeadInArc.Cpt.X - LeadInArc.Spt.X, "0.000") & "J" & Format(LeadInArc.Cpt.Y - LeadInArc.Spt.Y, "0.000"))
                     Else
-                        swc.WriteLine("G01X" & Format(A9.Ept.X, "0.000") & "Y" & Format(A9.Ept.Y, "0.000") & "Z" & Format(O, "0.000"))
+                        swc.WriteLine("G01X" & Format(LeadInArc.Ept.X, "0.000") & "Y" & Format(LeadInArc.Ept.Y, "0.000") & "Z" & Format(CurZ, "0.000"))
                     End If
                 ElseIf i = Num Then
-                    swc.WriteLine("G01X" & Format(pt1.X, "0.000") & "Y" & Format(pt1.Y, "0.000"))
+                    swc.WriteLine("G01X" & Format(PathEndPt.X, "0.000") & "Y" & Format(PathEndPt.Y, "0.000"))
                 Else
-                    L1 = New Line(Xvv(i - 1), Yvv(i - 1), Xvv(i), Yvv(i))
-                    L2 = New Line(Xvv(i), Yvv(i), Xvv(i + 1), Yvv(i + 1))
-                    L17 = L1.Para(1, R)
-                    L18 = L2.Para(1, R)
+                    Seg1 = New Line(Xvv(i - 1), Yvv(i - 1), Xvv(i), Yvv(i))
+                    Seg2 = New Line(Xvv(i), Yvv(i), Xvv(i + 1), Yvv(i + 1))
+                    PathLine1 = Seg1.Para(1, OffsetDist)
+                    PathLine2 = Seg2.Para(1, OffsetDist)
                     If Rvv(i) = 0 Then
-                        pt14 = L17.EP
-                        L17.Intsec(L18, pt14, h, P, Q)
-                        swc.WriteLine("G01X" & Format(pt14.X, "0.000") & "Y" & Format(pt14.Y, "0.000"))
+                        CornerPt = PathLine1.EP
+                        PathLine1.Intsec(PathLine2, CornerPt, Flg, Dist1, Dist2)
+                        swc.WriteLine("G01X" & Format(CornerPt.X, "0.000") & "Y" & Format(CornerPt.Y, "0.000"))
                     ElseIf Rvv(i) > 0 Then
-                        Z = Rvv(i)
-                        pt14 = New Pnt(Xvv(i + 1), Yvv(i + 1))
-                        Side = L1.RorL(pt14)
+                        FilletR = Rvv(i)
+                        CornerPt = New Pnt(Xvv(i + 1), Yvv(i + 1))
+                        Side = Seg1.RorL(CornerPt)
                         If Side = 0 Then
-                            swc.WriteLine("G01X" & Format(L17.EP.X, "0.000") & "Y" & Format(L17.EP.Y, "0.000"))
+                            swc.WriteLine("G01X" & Format(PathLine1.EP.X, "0.000") & "Y" & Format(PathLine1.EP.Y, "0.000"))
                         Else
                             If Side = 1 Then
-                                L = L1.Para(1, Z)
-                                L2 = L2.Para(1, Z)
-                                AA = "G03X"
+                                WorkLine = Seg1.Para(1, FilletR)
+                                Seg2 = Seg2.Para(1, FilletR)
+                                ArcCmd = "G03X"
                             ElseIf Side = 2 Then
-                                L = L1.Para(2, Z)
-                                L2 = L2.Para(2, Z)
-                                AA = "G02X"
+                                WorkLine = Seg1.Para(2, FilletR)
+                                Seg2 = Seg2.Para(2, FilletR)
+                                ArcCmd = "G02X"
                             End If
-                            L.Intsec(L2, pt14, h, P, Q)
-                            L17.Perpen(pt14, pt15, P)
-                            L18.Perpen(pt14, pt16, Q)
-                            N = pt15.Leng(pt16)
-                            swc.WriteLine("G01X" & Format(pt15.X, "0.000") & "Y" & Format(pt15.Y, "0.000"))
-                            If N > 0.001 Then swc.WriteLine(AA & Format(pt16.X, "0.000") & "Y" & Format(pt16.Y, "0.000") & "I" & Format(pt14.X - pt15.X, "0.000") & "J" & Format(pt14.Y - pt15.Y, "0.000"))
+                            WorkLine.Intsec(Seg2, CornerPt, Flg, Dist1, Dist2)
+                            PathLine1.Perpen(CornerPt, ArcStartPt, Dist1)
+                            PathLine2.Perpen(CornerPt, ArcEndPt, Dist2)
+                            ChordLen = ArcStartPt.Leng(ArcEndPt)
+                            swc.WriteLine("G01X" & Format(ArcStartPt.X, "0.000") & "Y" & Format(ArcStartPt.Y, "0.000"))
+                            If ChordLen > 0.001 Then swc.WriteLine(ArcCmd & Format(ArcEndPt.X, "0.000") & "Y" & Format(ArcEndPt.Y, "0.000") & "I" & Format(CornerPt.X - ArcStartPt.X, "0.000") & "J" & Format(CornerPt.Y - ArcStartPt.Y, "0.000"))
                         End If
                     ElseIf Rvv(i) < 0 Then
                         If Rvv(i) = Rvv(i + 1) And i + 1 < Num Then
-                            L3 = New Line(Xvv(i + 1), Yvv(i + 1), Xvv(i + 2), Yvv(i + 2))
-                            L18 = L3.Para(1, R)
-                            If L1.Arc3Line(L2, L3, A11) Then
-                                L17.Perpen(A11.Cpt, pt15, P)
-                                L18.Perpen(A11.Cpt, pt16, Q)
-                                N = pt15.Leng(pt16)
-                                swc.WriteLine("G01X" & Format(pt15.X, "0.000") & "Y" & Format(pt15.Y, "0.000"))
-                                If N > 0.001 Then
-                                    If A11.Hko = 3 Then
-                                        swc.WriteLine("G03X" & Format(pt16.X, "0.000") & "Y" & Format(pt16.Y, "0.000") & "I" & Format(A11.Cpt.X - pt15.X, "0.000") & "J" & Format(A11.Cpt.Y - pt15.Y, "0.000"))
+                            Seg3 = New Line(Xvv(i + 1), Yvv(i + 1), Xvv(i + 2), Yvv(i + 2))
+                            PathLine2 = Seg3.Para(1, OffsetDist)
+                            If Seg1.Arc3Line(Seg2, Seg3, CornerArc) Then
+                                PathLine1.Perpen(CornerArc.Cpt, ArcStartPt, Dist1)
+                                PathLine2.Perpen(CornerArc.Cpt, ArcEndPt, Dist2)
+                                ChordLen = ArcStartPt.Leng(ArcEndPt)
+                                swc.WriteLine("G01X" & Format(ArcStartPt.X, "0.000") & "Y" & Format(ArcStartPt.Y, "0.000"))
+                                If ChordLen > 0.001 Then
+                                    If CornerArc.Hko = 3 Then
+                                        swc.WriteLine("G03X" & Format(ArcEndPt.X, "0.000") & "Y" & Format(ArcEndPt.Y, "0.000") & "I" & Format(CornerArc.Cpt.X - ArcStartPt.X, "0.000") & "J" & Format(CornerArc.Cpt.Y - ArcStartPt.Y, "0.000"))
                                     Else
-                                        swc.WriteLine("G02X" & Format(pt16.X, "0.000") & "Y" & Format(pt16.Y, "0.000") & "I" & Format(A11.Cpt.X - pt15.X, "0.000") & "J" & Format(A11.Cpt.Y - pt15.Y, "0.000"))
+                                        swc.WriteLine("G02X" & Format(ArcEndPt.X, "0.000") & "Y" & Format(ArcEndPt.Y, "0.000") & "I" & Format(CornerArc.Cpt.X - ArcStartPt.X, "0.000") & "J" & Format(CornerArc.Cpt.Y - ArcStartPt.Y, "0.000"))
                                     End If
                                 End If
                                 i += 1
                             Else
                                 ' No arc fits the three lines, so the corner is cut sharp on the offsets.
-                                L18 = L2.Para(1, R)
-                                pt14 = L17.EP
-                                L17.Intsec(L18, pt14, h, P, Q)
-                                swc.WriteLine("G01X" & Format(pt14.X, "0.000") & "Y" & Format(pt14.Y, "0.000"))
+                                PathLine2 = Seg2.Para(1, OffsetDist)
+                                CornerPt = PathLine1.EP
+                                PathLine1.Intsec(PathLine2, CornerPt, Flg, Dist1, Dist2)
+                                swc.WriteLine("G01X" & Format(CornerPt.X, "0.000") & "Y" & Format(CornerPt.Y, "0.000"))
                             End If
                         Else
-                            pt14 = L17.EP
-                            L17.Intsec(L18, pt14, h, P, Q)
-                            swc.WriteLine("G01X" & Format(pt14.X, "0.000") & "Y" & Format(pt14.Y, "0.000"))
+                            CornerPt = PathLine1.EP
+                            PathLine1.Intsec(PathLine2, CornerPt, Flg, Dist1, Dist2)
+                            swc.WriteLine("G01X" & Format(CornerPt.X, "0.000") & "Y" & Format(CornerPt.Y, "0.000"))
                         End If
                     End If
-                    pt1 = L18.EP
+                    PathEndPt = PathLine2.EP
                 End If
                 i += 1
             Loop
-            If ARCflag2 = 1 Then swc.WriteLine("G03X" & Format(A10.Ept.X, "0.000") & "Y" & Format(A10.Ept.Y, "0.000") & "I" & Format(A10.Cpt.X - A10.Spt.X, "0.000") & "J" & Format(A10.Cpt.Y - A10.Spt.Y, "0.000"))
-            swc.WriteLine("G01X" & Format(pt2.X, "0.000") & "Y" & Format(pt2.Y, "0.000"))
+            If ARCflag2 = 1 Then swc.WriteLine("G03X" & Format(LeadOutArc.Ept.X, "0.000") & "Y" & Format(LeadOutArc.Ept.Y, "0.000") & "I" & Format(LeadOutArc.Cpt.X - LeadOutArc.Spt.X, "0.000") & "J" & Format(LeadOutArc.Cpt.Y - LeadOutArc.Spt.Y, "0.000"))
+            swc.WriteLine("G01X" & Format(ExitPt.X, "0.000") & "Y" & Format(ExitPt.Y, "0.000"))
             ' With ReturnHeight 0, the check pass goes back to the approach point at cut height
             ' before it lifts.
-            If ReturnHeight = 0 Then swc.WriteLine("G01X" & Format(pt.X, "0.000") & "Y" & Format(pt.Y, "0.000"))
+            If ReturnHeight = 0 Then swc.WriteLine("G01X" & Format(ApproachPt.X, "0.000") & "Y" & Format(ApproachPt.Y, "0.000"))
             swc.WriteLine("G00Z" & Format(RapidZ, "0.000"))
             swc.WriteLine("G00X0Y0")
             swc.WriteLine("M05")
