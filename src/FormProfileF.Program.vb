@@ -15,10 +15,10 @@ Partial Public Class FormProfileF
         Dim Pb As New Pnt
         Dim ln1cE As Line
         Dim Sarc1 As New Arc
-        Dim flag As Integer
+        Dim i As Integer
         Dim BLR, direction As Integer
         Dim ii As Integer
-        Dim DR, i As Double
+        Dim DR, CurZ As Double
 
         Dim Dis1, Dis2 As Double
 
@@ -110,12 +110,12 @@ Partial Public Class FormProfileF
             '-----------------------------------------------------------------------
             '            Top layer
             '-----------------------------------------------------------------------
-            i = FinishH
+            CurZ = FinishH
 
             ' With kaisu below 1 no pass is written, but the header and footer still are.
             For ii = 1 To kaisu
 
-                Swr.WriteLine("(----- " & Format(ii, "0") & " TIMES -----)")
+                swr.WriteLine("(----- " & Format(ii, "0") & " TIMES -----)")
 
                 ' The tool is only positioned from above on the first pass or when it lifts after
                 ' each pass. Otherwise it stays at cut depth and feeds straight from the last exit
@@ -125,46 +125,46 @@ Partial Public Class FormProfileF
                     ' A nonzero ZFchange sets the height where the rapid stops and the feed takes
                     ' over. Example: FinishH -5 and ZFchange 2 give G00Z-3.000 then G01Z-5.000.
                     If ZFchange = 0 Then
-                        swr.WriteLine("G00Z" & Format(i, "0.000"))
+                        swr.WriteLine("G00Z" & Format(CurZ, "0.000"))
                     Else
-                        swr.WriteLine("G00Z" & Format(i + ZFchange, "0.000"))
-                        swr.WriteLine("G01Z" & Format(i, "0.000"))
+                        swr.WriteLine("G00Z" & Format(CurZ + ZFchange, "0.000"))
+                        swr.WriteLine("G01Z" & Format(CurZ, "0.000"))
                     End If
                 Else
                     swr.WriteLine("G01X" & Format(Spt.X, "0.000") & "Y" & Format(Spt.Y, "0.000"))
                 End If
                 '  Check Arc Inside Outside 
 
-                For flag = 1 To Num
+                For i = 1 To Num
 
                     ' Cutter compensation starts on the first move with G41 and offset number DNo,
                     ' before any arc. When there is a lead-in arc, it starts on the linear move to
                     ' the arc start.
-                    If flag = 1 Then
+                    If i = 1 Then
                         '  Left Outside Start
                         If ARCflag1 = 1 Then
                             swr.WriteLine("G01G41X" & Format(Arc1.Spt.X, "0.000") & "Y" & Format(Arc1.Spt.Y, "0.000") & "D" & Format(DNo, "0"))
                             swr.WriteLine("G03X" & Format(Arc1.Ept.X, "0.000") & "Y" & Format(Arc1.Ept.Y, "0.000") & _
                                         "I" & Format(Arc1.Cpt.X - Arc1.Spt.X, "0.000") & "J" & Format(Arc1.Cpt.Y - Arc1.Spt.Y, "0.000"))
                         Else
-                            swr.WriteLine("G01G41X" & Format(Xvv(flag), "0.000") & "Y" & Format(Yvv(flag), "0.000") & "D" & Format(DNo, "0"))
+                            swr.WriteLine("G01G41X" & Format(Xvv(i), "0.000") & "Y" & Format(Yvv(i), "0.000") & "D" & Format(DNo, "0"))
                         End If
 
                     Else
 
                         ' A row radius of 0 gives a sharp corner, a positive one a fillet, and a
                         ' negative one a three-line arc.
-                        If Rvv(flag) = 0 Then
-                            swr.WriteLine("G01X" & Format(Xvv(flag), "0.000") & "Y" & Format(Yvv(flag), "0.000"))
+                        If Rvv(i) = 0 Then
+                            swr.WriteLine("G01X" & Format(Xvv(i), "0.000") & "Y" & Format(Yvv(i), "0.000"))
 
-                        ElseIf Rvv(flag) > 0 Then
+                        ElseIf Rvv(i) > 0 Then
 
-                            DR = Rvv(flag)
-                            Ln1 = New Line(Xvv(flag - 1), Yvv(flag - 1), Xvv(flag), Yvv(flag))
-                            ' A positive radius reads row flag + 1, so a radius on the last row
-                            ' (flag = Num) reads past the contour.
-                            Ln4 = New Line(Xvv(flag), Yvv(flag), Xvv(flag + 1), Yvv(flag + 1))
-                            PP1 = New Pnt(Xvv(flag + 1), Yvv(flag + 1))
+                            DR = Rvv(i)
+                            Ln1 = New Line(Xvv(i - 1), Yvv(i - 1), Xvv(i), Yvv(i))
+                            ' A positive radius reads row i + 1, so a radius on the last row
+                            ' (i = Num) reads past the contour.
+                            Ln4 = New Line(Xvv(i), Yvv(i), Xvv(i + 1), Yvv(i + 1))
+                            PP1 = New Pnt(Xvv(i + 1), Yvv(i + 1))
                             ' A BLR of 0 gets a plain corner. 1 offsets both segments to side 1
                             ' and cuts G03, and 2 offsets to side 2 and cuts G02. The offset
                             ' distance equals the fillet radius, so the offset lines meet at the
@@ -172,7 +172,7 @@ Partial Public Class FormProfileF
                             BLR = Ln1.RorL(PP1)
 
                             If BLR = 0 Then
-                                swr.WriteLine("G01X" & Format(Xvv(flag), "0.000") & "Y" & Format(Yvv(flag), "0.000"))
+                                swr.WriteLine("G01X" & Format(Xvv(i), "0.000") & "Y" & Format(Yvv(i), "0.000"))
                                 Continue For
                             ElseIf BLR = 1 Then
                                 Sln = Ln1.Para(1, DR)
@@ -192,14 +192,14 @@ Partial Public Class FormProfileF
                             swr.WriteLine(Dirs & Format(Pb.X, "0.000") & "Y" & Format(Pb.Y, "0.000") & _
                                         "I" & Format(PP1.X - Pc.X, "0.000") & "J" & Format(PP1.Y - Pc.Y, "0.000"))
 
-                        ElseIf Rvv(flag) < 0 Then
+                        ElseIf Rvv(i) < 0 Then
                             ' A negative value counts only when the next row holds the same value.
                             ' That pair becomes one arc through three segments, which reads rows
-                            ' up to flag + 2, so the pair must come before the last row.
-                            If Rvv(flag) = Rvv(flag + 1) And flag + 1 < Num Then
-                                Ln1 = New Line(Xvv(flag - 1), Yvv(flag - 1), Xvv(flag), Yvv(flag))
-                                Ln4 = New Line(Xvv(flag), Yvv(flag), Xvv(flag + 1), Yvv(flag + 1))
-                                ln1cE = New Line(Xvv(flag + 1), Yvv(flag + 1), Xvv(flag + 2), Yvv(flag + 2))
+                            ' up to i + 2, so the pair must come before the last row.
+                            If Rvv(i) = Rvv(i + 1) And i + 1 < Num Then
+                                Ln1 = New Line(Xvv(i - 1), Yvv(i - 1), Xvv(i), Yvv(i))
+                                Ln4 = New Line(Xvv(i), Yvv(i), Xvv(i + 1), Yvv(i + 1))
+                                ln1cE = New Line(Xvv(i + 1), Yvv(i + 1), Xvv(i + 2), Yvv(i + 2))
 
                                 If Ln1.Arc3Line(Ln4, ln1cE, Sarc1) Then
                                     swr.WriteLine("G01X" & Format(Sarc1.Spt.X, "0.000") & "Y" & Format(Sarc1.Spt.Y, "0.000"))
@@ -213,15 +213,15 @@ Partial Public Class FormProfileF
                                     ' The three-line arc has already reached past the next row, so
                                     ' that row is skipped. Changing the loop variable inside a VB
                                     ' For loop does carry into the next iteration.
-                                    flag = flag + 1
+                                    i = i + 1
                                 Else
                                     ' No arc fits the three lines, so the point is cut as a sharp corner.
-                                    swr.WriteLine("G01X" & Format(Xvv(flag), "0.000") & "Y" & Format(Yvv(flag), "0.000"))
+                                    swr.WriteLine("G01X" & Format(Xvv(i), "0.000") & "Y" & Format(Yvv(i), "0.000"))
                                 End If
                             Else
                                 ' A negative value without a matching next row is cut as a sharp
                                 ' corner.
-                                swr.WriteLine("G01X" & Format(Xvv(flag), "0.000") & "Y" & Format(Yvv(flag), "0.000"))
+                                swr.WriteLine("G01X" & Format(Xvv(i), "0.000") & "Y" & Format(Yvv(i), "0.000"))
                             End If
                         End If
                     End If
@@ -279,10 +279,10 @@ Partial Public Class FormProfileF
 
             swc.WriteLine("G00X" & Format(Spt.X, "0.000") & "Y" & Format(Spt.Y, "0.000"))
             If ZFchange = 0 Then
-                swc.WriteLine("G00Z" & Format(i, "0.000"))
+                swc.WriteLine("G00Z" & Format(CurZ, "0.000"))
             Else
-                swc.WriteLine("G00Z" & Format(i + ZFchange, "0.000"))
-                swc.WriteLine("G01Z" & Format(i, "0.000"))
+                swc.WriteLine("G00Z" & Format(CurZ + ZFchange, "0.000"))
+                swc.WriteLine("G01Z" & Format(CurZ, "0.000"))
             End If
 
             ' After the same approach as the finishing program, the tool rapids to ZDepth, and the
@@ -291,33 +291,33 @@ Partial Public Class FormProfileF
 
             '  Check Arc Inside Outside 
 
-            For flag = 1 To Num
+            For i = 1 To Num
 
-                If flag = 1 Then
+                If i = 1 Then
                     '  Left Outside Start
                     If ARCflag1 = 1 Then
                         swc.WriteLine("G01G41X" & Format(Arc1.Spt.X, "0.000") & "Y" & Format(Arc1.Spt.Y, "0.000") & "D" & Format(DNo, "0"))
                         swc.WriteLine("G03X" & Format(Arc1.Ept.X, "0.000") & "Y" & Format(Arc1.Ept.Y, "0.000") & _
                                     "I" & Format(Arc1.Cpt.X - Arc1.Spt.X, "0.000") & "J" & Format(Arc1.Cpt.Y - Arc1.Spt.Y, "0.000"))
                     Else
-                        swc.WriteLine("G01G41X" & Format(Xvv(flag), "0.000") & "Y" & Format(Yvv(flag), "0.000") & "D" & Format(DNo, "0"))
+                        swc.WriteLine("G01G41X" & Format(Xvv(i), "0.000") & "Y" & Format(Yvv(i), "0.000") & "D" & Format(DNo, "0"))
                     End If
 
                 Else
 
-                    If Rvv(flag) = 0 Then
-                        swc.WriteLine("G01X" & Format(Xvv(flag), "0.000") & "Y" & Format(Yvv(flag), "0.000"))
+                    If Rvv(i) = 0 Then
+                        swc.WriteLine("G01X" & Format(Xvv(i), "0.000") & "Y" & Format(Yvv(i), "0.000"))
 
-                    ElseIf Rvv(flag) > 0 Then
+                    ElseIf Rvv(i) > 0 Then
 
-                        DR = Rvv(flag)
-                        Ln1 = New Line(Xvv(flag - 1), Yvv(flag - 1), Xvv(flag), Yvv(flag))
-                        Ln4 = New Line(Xvv(flag), Yvv(flag), Xvv(flag + 1), Yvv(flag + 1))
-                        PP1 = New Pnt(Xvv(flag + 1), Yvv(flag + 1))
+                        DR = Rvv(i)
+                        Ln1 = New Line(Xvv(i - 1), Yvv(i - 1), Xvv(i), Yvv(i))
+                        Ln4 = New Line(Xvv(i), Yvv(i), Xvv(i + 1), Yvv(i + 1))
+                        PP1 = New Pnt(Xvv(i + 1), Yvv(i + 1))
                         BLR = Ln1.RorL(PP1)
 
                         If BLR = 0 Then
-                            swc.WriteLine("G01X" & Format(Xvv(flag), "0.000") & "Y" & Format(Yvv(flag), "0.000"))
+                            swc.WriteLine("G01X" & Format(Xvv(i), "0.000") & "Y" & Format(Yvv(i), "0.000"))
                             Continue For
                         ElseIf BLR = 1 Then
                             Sln = Ln1.Para(1, DR)
@@ -337,11 +337,11 @@ Partial Public Class FormProfileF
                         swc.WriteLine(Dirs & Format(Pb.X, "0.000") & "Y" & Format(Pb.Y, "0.000") & _
                                     "I" & Format(PP1.X - Pc.X, "0.000") & "J" & Format(PP1.Y - Pc.Y, "0.000"))
 
-                    ElseIf Rvv(flag) < 0 Then
-                        If Rvv(flag) = Rvv(flag + 1) And flag + 1 < Num Then
-                            Ln1 = New Line(Xvv(flag - 1), Yvv(flag - 1), Xvv(flag), Yvv(flag))
-                            Ln4 = New Line(Xvv(flag), Yvv(flag), Xvv(flag + 1), Yvv(flag + 1))
-                            ln1cE = New Line(Xvv(flag + 1), Yvv(flag + 1), Xvv(flag + 2), Yvv(flag + 2))
+                    ElseIf Rvv(i) < 0 Then
+                        If Rvv(i) = Rvv(i + 1) And i + 1 < Num Then
+                            Ln1 = New Line(Xvv(i - 1), Yvv(i - 1), Xvv(i), Yvv(i))
+                            Ln4 = New Line(Xvv(i), Yvv(i), Xvv(i + 1), Yvv(i + 1))
+                            ln1cE = New Line(Xvv(i + 1), Yvv(i + 1), Xvv(i + 2), Yvv(i + 2))
 
                             If Ln1.Arc3Line(Ln4, ln1cE, Sarc1) Then
                                 swc.WriteLine("G01X" & Format(Sarc1.Spt.X, "0.000") & "Y" & Format(Sarc1.Spt.Y, "0.000"))
@@ -352,13 +352,13 @@ Partial Public Class FormProfileF
                                     swc.WriteLine("G02X" & Format(Sarc1.Ept.X, "0.000") & "Y" & Format(Sarc1.Ept.Y, "0.000") & _
                                            "I" & Format(Sarc1.Cpt.X - Sarc1.Spt.X, "0.000") & "J" & Format(Sarc1.Cpt.Y - Sarc1.Spt.Y, "0.000"))
                                 End If
-                                flag = flag + 1
+                                i = i + 1
                             Else
                                 ' No arc fits the three lines, so the point is cut as a sharp corner.
-                                swc.WriteLine("G01X" & Format(Xvv(flag), "0.000") & "Y" & Format(Yvv(flag), "0.000"))
+                                swc.WriteLine("G01X" & Format(Xvv(i), "0.000") & "Y" & Format(Yvv(i), "0.000"))
                             End If
                         Else
-                            swc.WriteLine("G01X" & Format(Xvv(flag), "0.000") & "Y" & Format(Yvv(flag), "0.000"))
+                            swc.WriteLine("G01X" & Format(Xvv(i), "0.000") & "Y" & Format(Yvv(i), "0.000"))
                         End If
                     End If
                 End If
