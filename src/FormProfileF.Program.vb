@@ -16,7 +16,7 @@ Partial Public Class FormProfileF
         Dim ln1cE As Line
         Dim Sarc1 As New Arc
         Dim i As Integer
-        Dim BLR, direction As Integer
+        Dim BLR, Flg As Integer
         Dim ii As Integer
         Dim DR, CurZ As Double
 
@@ -184,7 +184,7 @@ Partial Public Class FormProfileF
                                 Dirs = "G02X"
                             End If
 
-                            Call Sln.Intsec(ln3, PP1, direction, Dis1, Dis2)
+                            Call Sln.Intsec(ln3, PP1, Flg, Dis1, Dis2)
                             Call Ln1.Perpen(PP1, Pc, Dis1)
                             Call Ln4.Perpen(PP1, Pb, Dis2)
 
@@ -329,7 +329,7 @@ Partial Public Class FormProfileF
                             Dirs = "G02X"
                         End If
 
-                        Call Sln.Intsec(ln3, PP1, direction, Dis1, Dis2)
+                        Call Sln.Intsec(ln3, PP1, Flg, Dis1, Dis2)
                         Call Ln1.Perpen(PP1, Pc, Dis1)
                         Call Ln4.Perpen(PP1, Pb, Dis2)
 

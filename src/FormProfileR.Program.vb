@@ -121,7 +121,7 @@ Partial Public Class FormProfileR
 
                 swr.WriteLine("(--- Z " & Format(CurZ, "0.000") & " ---)")
 
-                Dim sw As Integer
+                Dim Side As Integer
                 i = 1
                 Do Until i > Num  'EndPoint NO. Loop
                     If i = 1 Then
@@ -145,17 +145,17 @@ Partial Public Class FormProfileR
                             LW1 = New Line(Xvv(i - 1), Yvv(i - 1), Xvv(i), Yvv(i))
                             LineA = New Line(Xvv(i), Yvv(i), Xvv(i + 1), Yvv(i + 1))
                             CPA = New Pnt(Xvv(i + 1), Yvv(i + 1))
-                            sw = LW1.RorL(CPA)
+                            Side = LW1.RorL(CPA)
                             ' RorL 0 gives a sharp corner. Otherwise 1 and 2 choose the Para side
                             ' and write G03 or G02.
-                            If sw = 0 Then
+                            If Side = 0 Then
                                 swr.WriteLine("G01X" & Format(Xvv(i), "0.000") & "Y" & Format(Yvv(i), "0.000"))
                             Else
-                                If sw = 1 Then
+                                If Side = 1 Then
                                     L1 = LW1.Para(1, CR1)
                                     LW3 = LineA.Para(1, CR1)
                                     strDesc = "G03X"
-                                ElseIf sw = 2 Then
+                                ElseIf Side = 2 Then
                                     L1 = LW1.Para(2, CR1)
                                     LW3 = LineA.Para(2, CR1)
                                     strDesc = "G02X"
