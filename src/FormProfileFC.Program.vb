@@ -6,18 +6,18 @@ Partial Public Class FormProfileFC
     '計算・出力ボタン
     Private Sub btnExe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExe.Click
         Dim i, j As Integer
-        Dim L1, L2, L7 As Line
-        Dim L3, L4, L5, L6 As New Line
-        Dim P1, P4 As Pnt
-        Dim P2, P3, P5, E0 As New Pnt
-        Dim ARC1, ARC2, ARC3 As New Arc
-        Dim Zcut, kyori As Double
-        Dim flag1 As Integer
-        Dim r1 As Double
-        Dim x2, y11 As Double
-        Dim kaku As Integer
-        Dim HEN As Double
-        Dim gnr As String = ""
+        Dim Seg1, Seg2, Seg3 As Line
+        Dim Ofs1, Ofs2, FilOfs1, FilOfs2 As New Line
+        Dim StartPt, EndPt As Pnt
+        Dim ArcEpt, LastPt, ArcSpt, CrossPt As New Pnt
+        Dim EntryArc, TangentArc, ExitArc As New Arc
+        Dim CurZ, kyori As Double
+        Dim Flg As Integer
+        Dim CornerR As Double
+        Dim Dist1, Dist2 As Double
+        Dim TurnSide As Integer
+        Dim ChordLen As Double
+        Dim ArcCmd As String = ""
 
         Try
 
@@ -71,63 +71,63 @@ Partial Public Class FormProfileFC
             ' left for finishing. For example, CutR 5 and Nokoshi 0.2 give an offset of 5.2. Every
             ' offset line below uses side 1 at this distance.
             kyori = CutR + Nokoshi
-            L1 = New Line(Xvv(1), Yvv(1), Xvv(2), Yvv(2))
-            L4 = L1.Para(1, kyori)
+            Seg1 = New Line(Xvv(1), Yvv(1), Xvv(2), Yvv(2))
+            Ofs2 = Seg1.Para(1, kyori)
             If APflag = 1 Then
                 ' With automatic approach, the start point lies APLeng off the first segment, at
                 ' its start. Otherwise the typed X and Y are used.
-                L2 = L1.Para(1, APLeng)
-                P1 = L2.SP
+                Seg2 = Seg1.Para(1, APLeng)
+                StartPt = Seg2.SP
             Else
-                P1 = New Pnt(APX, APY)
+                StartPt = New Pnt(APX, APY)
             End If
 
             '最初の円弧
             If ARCflag1 = 1 Then
-                L2 = L1.Para(1, APR)
-                ARC1.Cpt = L2.SP
+                Seg2 = Seg1.Para(1, APR)
+                EntryArc.Cpt = Seg2.SP
                 ' The entry arc's center lies APR off the first segment, and its radius is APR
                 ' minus the offset, so the arc ends on the tool-center path. APR 10 with an offset
                 ' of 5.2 gives radius 4.8. An APR at or below the offset gives a zero or negative
                 ' radius.
-                ARC1.R = APR - kyori
-                ARC1.Hko = 3
-                ARC1.Ept = L4.SP
+                EntryArc.R = APR - kyori
+                EntryArc.Hko = 3
+                EntryArc.Ept = Ofs2.SP
                 ' The arc start is the end point rotated 45 degrees about the center, so the entry
                 ' arc always spans 45 degrees and is written as G03.
-                ARC1.Spt = ARC1.Cpt.Rot(ARC1.Ept, -45)
+                EntryArc.Spt = EntryArc.Cpt.Rot(EntryArc.Ept, -45)
             Else
-                ARC1.Ept = L4.SP
+                EntryArc.Ept = Ofs2.SP
             End If
 
             ' Num points define Num-1 segments, so the last segment runs from point Num-1 to point
             ' Num.
-            L1 = New Line(Xvv(Num - 1), Yvv(Num - 1), Xvv(Num), Yvv(Num))
-            L4 = L1.Para(1, kyori)
-            P3 = L4.EP
+            Seg1 = New Line(Xvv(Num - 1), Yvv(Num - 1), Xvv(Num), Yvv(Num))
+            Ofs2 = Seg1.Para(1, kyori)
+            LastPt = Ofs2.EP
 
             If ESflag = 1 Then
-                L2 = L1.Para(1, ESLeng)
-                P4 = L2.EP
+                Seg2 = Seg1.Para(1, ESLeng)
+                EndPt = Seg2.EP
             Else
-                P4 = New Pnt(ESX, ESY)
+                EndPt = New Pnt(ESX, ESY)
             End If
 
             '終わりの円弧
             If ARCflag2 = 1 Then
-                L2 = L1.Para(1, ESR)
-                ARC3.Cpt = L2.EP
-                ARC3.R = ESR - kyori
-                ARC3.Hko = 3
-                ARC3.Spt = L4.EP
+                Seg2 = Seg1.Para(1, ESR)
+                ExitArc.Cpt = Seg2.EP
+                ExitArc.R = ESR - kyori
+                ExitArc.Hko = 3
+                ExitArc.Spt = Ofs2.EP
                 ' The exit arc mirrors the entry: it starts at the end of the last offset segment
                 ' and turns 45 degrees about a center ESR off the last segment.
-                ARC3.Ept = ARC3.Cpt.Rot(ARC3.Spt, 45)
+                ExitArc.Ept = ExitArc.Cpt.Rot(ExitArc.Spt, 45)
             Else
-                ARC3.Spt = L4.EP
+                ExitArc.Spt = Ofs2.EP
             End If
-            ' Zcut never changes inside the loop, so every pass runs at the same finish height.
-            Zcut = FinishH
+            ' CurZ never changes inside the loop, so every pass runs at the same finish height.
+            CurZ = FinishH
 
             For i = 1 To kaisu
                 swr.WriteLine("(" & "----- " & Format(i, "0") & " TIMES" & " -----" & ")")
@@ -136,81 +136,81 @@ Partial Public Class FormProfileFC
                 ' rapid height. Otherwise it is still at cut depth at the exit point and feeds
                 ' straight back to the approach point.
                 If i = 1 Or ReturnHeight = 1 Then
-                    swr.WriteLine("G00X" & Format(P1.X, "0.000") & "Y" & Format(P1.Y, "0.000"))
+                    swr.WriteLine("G00X" & Format(StartPt.X, "0.000") & "Y" & Format(StartPt.Y, "0.000"))
 
                     ' With ZFchange set, the rapid stops ZFchange above the cut depth and the rest
                     ' of the descent is fed.
                     If ZFchange = 0 Then
-                        swr.WriteLine("G00Z" & Format(Zcut, "0.000"))
+                        swr.WriteLine("G00Z" & Format(CurZ, "0.000"))
                     Else
-                        swr.WriteLine("G00Z" & Format(Zcut + ZFchange, "0.000"))
-                        swr.WriteLine("G01Z" & Format(Zcut, "0.000"))
+                        swr.WriteLine("G00Z" & Format(CurZ + ZFchange, "0.000"))
+                        swr.WriteLine("G01Z" & Format(CurZ, "0.000"))
                     End If
                 Else
-                    swr.WriteLine("G01X" & Format(P1.X, "0.000") & "Y" & Format(P1.Y, "0.000"))
+                    swr.WriteLine("G01X" & Format(StartPt.X, "0.000") & "Y" & Format(StartPt.Y, "0.000"))
                 End If
                 For j = 1 To Num
 
                     If j = 1 Then
 
                         If ARCflag1 = 1 Then
-                            swr.WriteLine("G01X" & Format(ARC1.Spt.X, "0.000") & "Y" & Format(ARC1.Spt.Y, "0.000"))
-                            swr.WriteLine("G03X" & Format(ARC1.Ept.X, "0.000") & "Y" & Format(ARC1.Ept.Y, "0.000") & "I" & _
-                            Format(ARC1.Cpt.X - ARC1.Spt.X, "0.000") & "J" & Format(ARC1.Cpt.Y - ARC1.Spt.Y, "0.000"))
+                            swr.WriteLine("G01X" & Format(EntryArc.Spt.X, "0.000") & "Y" & Format(EntryArc.Spt.Y, "0.000"))
+                            swr.WriteLine("G03X" & Format(EntryArc.Ept.X, "0.000") & "Y" & Format(EntryArc.Ept.Y, "0.000") & "I" & _
+                            Format(EntryArc.Cpt.X - EntryArc.Spt.X, "0.000") & "J" & Format(EntryArc.Cpt.Y - EntryArc.Spt.Y, "0.000"))
                         Else
-                            swr.WriteLine("G01X" & Format(ARC1.Ept.X, "0.000") & "Y" & Format(ARC1.Ept.Y, "0.000"))
+                            swr.WriteLine("G01X" & Format(EntryArc.Ept.X, "0.000") & "Y" & Format(EntryArc.Ept.Y, "0.000"))
                         End If
                     ElseIf j = Num Then
-                        swr.WriteLine("G01X" & Format(P3.X, "0.000") & "Y" & Format(P3.Y, "0.000"))
+                        swr.WriteLine("G01X" & Format(LastPt.X, "0.000") & "Y" & Format(LastPt.Y, "0.000"))
 
                     Else
-                        L1 = New Line(Xvv(j - 1), Yvv(j - 1), Xvv(j), Yvv(j))
-                        L2 = New Line(Xvv(j), Yvv(j), Xvv(j + 1), Yvv(j + 1))
+                        Seg1 = New Line(Xvv(j - 1), Yvv(j - 1), Xvv(j), Yvv(j))
+                        Seg2 = New Line(Xvv(j), Yvv(j), Xvv(j + 1), Yvv(j + 1))
 
-                        L3 = L1.Para(1, kyori)
-                        L4 = L2.Para(1, kyori)
+                        Ofs1 = Seg1.Para(1, kyori)
+                        Ofs2 = Seg2.Para(1, kyori)
 
                         If Rvv(j) = 0 Then
-                            E0 = L3.EP
-                            L3.Intsec(L4, E0, flag1, x2, y11)
-                            swr.WriteLine("G01X" & Format(E0.X, "0.000") & "Y" & Format(E0.Y, "0.000"))
+                            CrossPt = Ofs1.EP
+                            Ofs1.Intsec(Ofs2, CrossPt, Flg, Dist1, Dist2)
+                            swr.WriteLine("G01X" & Format(CrossPt.X, "0.000") & "Y" & Format(CrossPt.Y, "0.000"))
 
                         ElseIf Rvv(j) > 0 Then
-                            r1 = Rvv(j)
-                            E0 = New Pnt(Xvv(j + 1), Yvv(j + 1))
+                            CornerR = Rvv(j)
+                            CrossPt = New Pnt(Xvv(j + 1), Yvv(j + 1))
                             ' RorL tells which side of the incoming segment the next vertex lies
                             ' on. 0 means the segments are collinear and no fillet is cut. 1
                             ' selects side-1 offsets with G03, and 2 selects side-2 offsets with
                             ' G02.
-                            kaku = L1.RorL(E0)
+                            TurnSide = Seg1.RorL(CrossPt)
 
-                            If kaku = 0 Then
-                                swr.WriteLine("G01X" & Format(L3.EP.X, "0.000") & "Y" & Format(L3.EP.Y, "0.000"))
+                            If TurnSide = 0 Then
+                                swr.WriteLine("G01X" & Format(Ofs1.EP.X, "0.000") & "Y" & Format(Ofs1.EP.Y, "0.000"))
 
                             Else
-                                If kaku = 1 Then
-                                    L5 = L1.Para(1, r1)
-                                    L6 = L2.Para(1, r1)
-                                    gnr = "G03X"
-                                ElseIf kaku = 2 Then
-                                    L5 = L1.Para(2, r1)
-                                    L6 = L2.Para(2, r1)
-                                    gnr = "G02X"
+                                If TurnSide = 1 Then
+                                    FilOfs1 = Seg1.Para(1, CornerR)
+                                    FilOfs2 = Seg2.Para(1, CornerR)
+                                    ArcCmd = "G03X"
+                                ElseIf TurnSide = 2 Then
+                                    FilOfs1 = Seg1.Para(2, CornerR)
+                                    FilOfs2 = Seg2.Para(2, CornerR)
+                                    ArcCmd = "G02X"
                                 End If
                                 ' The fillet center is where the two segments, each offset by the
                                 ' fillet radius, intersect. Its perpendicular feet on the
-                                ' tool-center lines give the arc start P5 and end P2.
-                                L5.Intsec(L6, E0, flag1, x2, y11)
-                                L3.Perpen(E0, P5, x2)
-                                L4.Perpen(E0, P2, y11)
-                                HEN = P5.Leng(P2)
-                                swr.WriteLine("G01X" & Format(P5.X, "0.000") & "Y" & Format(P5.Y, "0.000"))
+                                ' tool-center lines give the arc start ArcSpt and end ArcEpt.
+                                FilOfs1.Intsec(FilOfs2, CrossPt, Flg, Dist1, Dist2)
+                                Ofs1.Perpen(CrossPt, ArcSpt, Dist1)
+                                Ofs2.Perpen(CrossPt, ArcEpt, Dist2)
+                                ChordLen = ArcSpt.Leng(ArcEpt)
+                                swr.WriteLine("G01X" & Format(ArcSpt.X, "0.000") & "Y" & Format(ArcSpt.Y, "0.000"))
                                 ' Arcs shorter than 0.001 are dropped. At three decimals their
                                 ' start and end would print as the same point, which a control
                                 ' could read as a full circle.
-                                If HEN > 0.001 Then
-                                    swr.WriteLine(gnr & Format(P2.X, "0.000") & "Y" & Format(P2.Y, "0.000") & "I" & _
-                                    Format(E0.X - P5.X, "0.000") & "J" & Format(E0.Y - P5.Y, "0.000"))
+                                If ChordLen > 0.001 Then
+                                    swr.WriteLine(ArcCmd & Format(ArcEpt.X, "0.000") & "Y" & Format(ArcEpt.Y, "0.000") & "I" & _
+                                    Format(CrossPt.X - ArcSpt.X, "0.000") & "J" & Format(CrossPt.Y - ArcSpt.Y, "0.000"))
                                 End If
                             End If
 
@@ -218,24 +218,24 @@ Partial Public Class FormProfileFC
                         ElseIf Rvv(j) < 0 Then
 
                             ' Two consecutive vertices with the same negative value, before the last
-                            ' one, form one arc tangent to three lines. L4 is replaced by the offset of the third
-                            ' line, so the arc end and P3 come from that line.
+                            ' one, form one arc tangent to three lines. Ofs2 is replaced by the offset of the third
+                            ' line, so the arc end and LastPt come from that line.
                             If Rvv(j) = Rvv(j + 1) And j + 1 < Num Then
-                                L7 = New Line(Xvv(j + 1), Yvv(j + 1), Xvv(j + 2), Yvv(j + 2))
-                                L4 = L7.Para(1, kyori)
+                                Seg3 = New Line(Xvv(j + 1), Yvv(j + 1), Xvv(j + 2), Yvv(j + 2))
+                                Ofs2 = Seg3.Para(1, kyori)
 
-                                If L1.Arc3Line(L2, L7, ARC2) = True Then
-                                    L3.Perpen(ARC2.Cpt, P5, x2)
-                                    L4.Perpen(ARC2.Cpt, P2, y11)
-                                    HEN = P5.Leng(P2)
-                                    swr.WriteLine("G01X" & Format(P5.X, "0.000") & "Y" & Format(P5.Y, "0.000"))
-                                    If HEN > 0.001 Then
-                                        If ARC2.Hko = 3 Then
-                                            swr.WriteLine("G03X" & Format(P2.X, "0.000") & "Y" & Format(P2.Y, "0.000") & "I" & _
-                                            Format(ARC2.Cpt.X - P5.X, "0.000") & "J" & Format(ARC2.Cpt.Y - P5.Y, "0.000"))
+                                If Seg1.Arc3Line(Seg2, Seg3, TangentArc) = True Then
+                                    Ofs1.Perpen(TangentArc.Cpt, ArcSpt, Dist1)
+                                    Ofs2.Perpen(TangentArc.Cpt, ArcEpt, Dist2)
+                                    ChordLen = ArcSpt.Leng(ArcEpt)
+                                    swr.WriteLine("G01X" & Format(ArcSpt.X, "0.000") & "Y" & Format(ArcSpt.Y, "0.000"))
+                                    If ChordLen > 0.001 Then
+                                        If TangentArc.Hko = 3 Then
+                                            swr.WriteLine("G03X" & Format(ArcEpt.X, "0.000") & "Y" & Format(ArcEpt.Y, "0.000") & "I" & _
+                                            Format(TangentArc.Cpt.X - ArcSpt.X, "0.000") & "J" & Format(TangentArc.Cpt.Y - ArcSpt.Y, "0.000"))
                                         Else
-                                            swr.WriteLine("G02X" & Format(P2.X, "0.000") & "Y" & Format(P2.Y, "0.000") & "I" & _
-                                                                           Format(ARC2.Cpt.X - P5.X, "0.000") & "J" & Format(ARC2.Cpt.Y - P5.Y, "0.000"))
+                                            swr.WriteLine("G02X" & Format(ArcEpt.X, "0.000") & "Y" & Format(ArcEpt.Y, "0.000") & "I" & _
+                                                                           Format(TangentArc.Cpt.X - ArcSpt.X, "0.000") & "J" & Format(TangentArc.Cpt.Y - ArcSpt.Y, "0.000"))
                                         End If
 
                                     End If
@@ -244,32 +244,32 @@ Partial Public Class FormProfileFC
                                     j = j + 1
                                 Else
                                     ' No arc fits the three lines, so the corner is cut sharp on the offsets.
-                                    L4 = L2.Para(1, kyori)
-                                    E0 = L3.EP
-                                    L3.Intsec(L4, E0, flag1, x2, y11)
-                                    swr.WriteLine("G01X" & Format(E0.X, "0.000") & "Y" & Format(E0.Y, "0.000"))
+                                    Ofs2 = Seg2.Para(1, kyori)
+                                    CrossPt = Ofs1.EP
+                                    Ofs1.Intsec(Ofs2, CrossPt, Flg, Dist1, Dist2)
+                                    swr.WriteLine("G01X" & Format(CrossPt.X, "0.000") & "Y" & Format(CrossPt.Y, "0.000"))
                                 End If
                             Else
-                                E0 = L3.EP
-                                L3.Intsec(L4, E0, flag1, x2, y11)
-                                swr.WriteLine("G01X" & Format(E0.X, "0.000") & "Y" & Format(E0.Y, "0.000"))
+                                CrossPt = Ofs1.EP
+                                Ofs1.Intsec(Ofs2, CrossPt, Flg, Dist1, Dist2)
+                                swr.WriteLine("G01X" & Format(CrossPt.X, "0.000") & "Y" & Format(CrossPt.Y, "0.000"))
                             End If
 
                         End If
-                        ' P3 is the end of the latest offset segment and becomes the last contour
+                        ' LastPt is the end of the latest offset segment and becomes the last contour
                         ' point written when j reaches Num.
-                        P3 = L4.EP
+                        LastPt = Ofs2.EP
                     End If
 
                 Next j
 
                 If ARCflag2 = 1 Then
-                    swr.WriteLine("G03X" & Format(ARC3.Ept.X, "0.000") & "Y" & Format(ARC3.Ept.Y, "0.000") & "I" & _
-                    Format(ARC3.Cpt.X - ARC3.Spt.X, "0.000") & "J" & Format(ARC3.Cpt.Y - ARC3.Spt.Y, "0.000"))
+                    swr.WriteLine("G03X" & Format(ExitArc.Ept.X, "0.000") & "Y" & Format(ExitArc.Ept.Y, "0.000") & "I" & _
+                    Format(ExitArc.Cpt.X - ExitArc.Spt.X, "0.000") & "J" & Format(ExitArc.Cpt.Y - ExitArc.Spt.Y, "0.000"))
 
                 End If
 
-                swr.WriteLine("G01X" & Format(P4.X, "0.000") & "Y" & Format(P4.Y, "0.000"))
+                swr.WriteLine("G01X" & Format(EndPt.X, "0.000") & "Y" & Format(EndPt.Y, "0.000"))
 
                 ' ReturnHeight 1 retracts after every pass. Otherwise the tool retracts once after
                 ' the last pass, just below.
@@ -317,12 +317,12 @@ Partial Public Class FormProfileFC
             swc.WriteLine("F" & Format(Feed, "0"))
             swc.WriteLine("M03")
 
-            swc.WriteLine("G00X" & Format(P1.X, "0.000") & "Y" & Format(P1.Y, "0.000"))
+            swc.WriteLine("G00X" & Format(StartPt.X, "0.000") & "Y" & Format(StartPt.Y, "0.000"))
             If ZFchange = 0 Then
-                swc.WriteLine("G00Z" & Format(Zcut, "0.000"))
+                swc.WriteLine("G00Z" & Format(CurZ, "0.000"))
             Else
-                swc.WriteLine("G00Z" & Format(Zcut + ZFchange, "0.000"))
-                swc.WriteLine("G01Z" & Format(Zcut, "0.000"))
+                swc.WriteLine("G00Z" & Format(CurZ + ZFchange, "0.000"))
+                swc.WriteLine("G01Z" & Format(CurZ, "0.000"))
             End If
 
 
@@ -336,101 +336,101 @@ Partial Public Class FormProfileFC
                 If j = 1 Then
 
                     If ARCflag1 = 1 Then
-                        swc.WriteLine("G01X" & Format(ARC1.Spt.X, "0.000") & "Y" & Format(ARC1.Spt.Y, "0.000"))
-                        swc.WriteLine("G03X" & Format(ARC1.Ept.X, "0.000") & "Y" & Format(ARC1.Ept.Y, "0.000") & "I" & _
-                        Format(ARC1.Cpt.X - ARC1.Spt.X, "0.000") & "J" & Format(ARC1.Cpt.Y - ARC1.Spt.Y, "0.000"))
+                        swc.WriteLine("G01X" & Format(EntryArc.Spt.X, "0.000") & "Y" & Format(EntryArc.Spt.Y, "0.000"))
+                        swc.WriteLine("G03X" & Format(EntryArc.Ept.X, "0.000") & "Y" & Format(EntryArc.Ept.Y, "0.000") & "I" & _
+                        Format(EntryArc.Cpt.X - EntryArc.Spt.X, "0.000") & "J" & Format(EntryArc.Cpt.Y - EntryArc.Spt.Y, "0.000"))
                     Else
-                        swc.WriteLine("G01X" & Format(ARC1.Ept.X, "0.000") & "Y" & Format(ARC1.Ept.Y, "0.000"))
+                        swc.WriteLine("G01X" & Format(EntryArc.Ept.X, "0.000") & "Y" & Format(EntryArc.Ept.Y, "0.000"))
                     End If
 
                 ElseIf j = Num Then
-                    swc.WriteLine("G01X" & Format(P3.X, "0.000") & "Y" & Format(P3.Y, "0.000"))
+                    swc.WriteLine("G01X" & Format(LastPt.X, "0.000") & "Y" & Format(LastPt.Y, "0.000"))
                 Else
-                    L1 = New Line(Xvv(j - 1), Yvv(j - 1), Xvv(j), Yvv(j))
-                    L2 = New Line(Xvv(j), Yvv(j), Xvv(j + 1), Yvv(j + 1))
+                    Seg1 = New Line(Xvv(j - 1), Yvv(j - 1), Xvv(j), Yvv(j))
+                    Seg2 = New Line(Xvv(j), Yvv(j), Xvv(j + 1), Yvv(j + 1))
 
-                    L3 = L1.Para(1, kyori)
-                    L4 = L2.Para(1, kyori)
+                    Ofs1 = Seg1.Para(1, kyori)
+                    Ofs2 = Seg2.Para(1, kyori)
 
                     If Rvv(j) = 0 Then
-                        E0 = L3.EP
-                        L3.Intsec(L4, E0, flag1, x2, y11)
-                        swc.WriteLine("G01X" & Format(E0.X, "0.000") & "Y" & Format(E0.Y, "0.000"))
+                        CrossPt = Ofs1.EP
+                        Ofs1.Intsec(Ofs2, CrossPt, Flg, Dist1, Dist2)
+                        swc.WriteLine("G01X" & Format(CrossPt.X, "0.000") & "Y" & Format(CrossPt.Y, "0.000"))
                     ElseIf Rvv(j) > 0 Then
-                        r1 = Rvv(j)
-                        E0 = New Pnt(Xvv(j + 1), Yvv(j + 1))
-                        kaku = L1.RorL(E0)
-                        If kaku = 0 Then
-                            swc.WriteLine("G01X" & Format(L3.EP.X, "0.000") & "Y" & Format(L3.EP.Y, "0.000"))
+                        CornerR = Rvv(j)
+                        CrossPt = New Pnt(Xvv(j + 1), Yvv(j + 1))
+                        TurnSide = Seg1.RorL(CrossPt)
+                        If TurnSide = 0 Then
+                            swc.WriteLine("G01X" & Format(Ofs1.EP.X, "0.000") & "Y" & Format(Ofs1.EP.Y, "0.000"))
                         Else
-                            If kaku = 1 Then
-                                L5 = L1.Para(1, r1)
-                                L6 = L2.Para(1, r1)
-                                gnr = "G03X"
-                            ElseIf kaku = 2 Then
-                                L5 = L1.Para(2, r1)
-                                L6 = L2.Para(2, r1)
-                                gnr = "G02X"
+                            If TurnSide = 1 Then
+                                FilOfs1 = Seg1.Para(1, CornerR)
+                                FilOfs2 = Seg2.Para(1, CornerR)
+                                ArcCmd = "G03X"
+                            ElseIf TurnSide = 2 Then
+                                FilOfs1 = Seg1.Para(2, CornerR)
+                                FilOfs2 = Seg2.Para(2, CornerR)
+                                ArcCmd = "G02X"
                             End If
-                            L5.Intsec(L6, E0, flag1, x2, y11)
-                            L3.Perpen(E0, P5, x2)
-                            L4.Perpen(E0, P2, y11)
-                            HEN = P5.Leng(P2)
-                            swc.WriteLine("G01X" & Format(P5.X, "0.000") & "Y" & Format(P5.Y, "0.000"))
-                            If HEN > 0.001 Then
-                                swc.WriteLine(gnr & Format(P2.X, "0.000") & "Y" & Format(P2.Y, "0.000") & "I" & _
-                                Format(E0.X - P5.X, "0.000") & "J" & Format(E0.Y - P5.Y, "0.000"))
+                            FilOfs1.Intsec(FilOfs2, CrossPt, Flg, Dist1, Dist2)
+                            Ofs1.Perpen(CrossPt, ArcSpt, Dist1)
+                            Ofs2.Perpen(CrossPt, ArcEpt, Dist2)
+                            ChordLen = ArcSpt.Leng(ArcEpt)
+                            swc.WriteLine("G01X" & Format(ArcSpt.X, "0.000") & "Y" & Format(ArcSpt.Y, "0.000"))
+                            If ChordLen > 0.001 Then
+                                swc.WriteLine(ArcCmd & Format(ArcEpt.X, "0.000") & "Y" & Format(ArcEpt.Y, "0.000") & "I" & _
+                                Format(CrossPt.X - ArcSpt.X, "0.000") & "J" & Format(CrossPt.Y - ArcSpt.Y, "0.000"))
                             End If
                         End If
 
 
                     ElseIf Rvv(j) < 0 Then
                         If Rvv(j) = Rvv(j + 1) And j + 1 < Num Then
-                            L7 = New Line(Xvv(j + 1), Yvv(j + 1), Xvv(j + 2), Yvv(j + 2))
-                            L4 = L7.Para(1, kyori)
+                            Seg3 = New Line(Xvv(j + 1), Yvv(j + 1), Xvv(j + 2), Yvv(j + 2))
+                            Ofs2 = Seg3.Para(1, kyori)
 
-                            If L1.Arc3Line(L2, L7, ARC2) = True Then
-                                L3.Perpen(ARC2.Cpt, P5, x2)
-                                L4.Perpen(ARC2.Cpt, P2, y11)
-                                HEN = P5.Leng(P2)
-                                swc.WriteLine("G01X" & Format(P5.X, "0.000") & "Y" & Format(P5.Y, "0.000"))
-                                If HEN > 0.001 Then
-                                    If ARC2.Hko = 3 Then
-                                        swc.WriteLine("G03X" & Format(P2.X, "0.000") & "Y" & Format(P2.Y, "0.000") & "I" & _
-                                        Format(ARC2.Cpt.X - P5.X, "0.000") & "J" & Format(ARC2.Cpt.Y - P5.Y, "0.000"))
+                            If Seg1.Arc3Line(Seg2, Seg3, TangentArc) = True Then
+                                Ofs1.Perpen(TangentArc.Cpt, ArcSpt, Dist1)
+                                Ofs2.Perpen(TangentArc.Cpt, ArcEpt, Dist2)
+                                ChordLen = ArcSpt.Leng(ArcEpt)
+                                swc.WriteLine("G01X" & Format(ArcSpt.X, "0.000") & "Y" & Format(ArcSpt.Y, "0.000"))
+                                If ChordLen > 0.001 Then
+                                    If TangentArc.Hko = 3 Then
+                                        swc.WriteLine("G03X" & Format(ArcEpt.X, "0.000") & "Y" & Format(ArcEpt.Y, "0.000") & "I" & _
+                                        Format(TangentArc.Cpt.X - ArcSpt.X, "0.000") & "J" & Format(TangentArc.Cpt.Y - ArcSpt.Y, "0.000"))
                                     Else
-                                        swc.WriteLine("G02X" & Format(P2.X, "0.000") & "Y" & Format(P2.Y, "0.000") & "I" & _
-                                                                       Format(ARC2.Cpt.X - P5.X, "0.000") & "J" & Format(ARC2.Cpt.Y - P5.Y, "0.000"))
+                                        swc.WriteLine("G02X" & Format(ArcEpt.X, "0.000") & "Y" & Format(ArcEpt.Y, "0.000") & "I" & _
+                                                                       Format(TangentArc.Cpt.X - ArcSpt.X, "0.000") & "J" & Format(TangentArc.Cpt.Y - ArcSpt.Y, "0.000"))
                                     End If
 
                                 End If
                                 j = j + 1
                             Else
                                 ' No arc fits the three lines, so the corner is cut sharp on the offsets.
-                                L4 = L2.Para(1, kyori)
-                                E0 = L3.EP
-                                L3.Intsec(L4, E0, flag1, x2, y11)
-                                swc.WriteLine("G01X" & Format(E0.X, "0.000") & "Y" & Format(E0.Y, "0.000"))
+                                Ofs2 = Seg2.Para(1, kyori)
+                                CrossPt = Ofs1.EP
+                                Ofs1.Intsec(Ofs2, CrossPt, Flg, Dist1, Dist2)
+                                swc.WriteLine("G01X" & Format(CrossPt.X, "0.000") & "Y" & Format(CrossPt.Y, "0.000"))
                             End If
                         Else
-                            E0 = L3.EP
-                            L3.Intsec(L4, E0, flag1, x2, y11)
-                            swc.WriteLine("G01X" & Format(E0.X, "0.000") & "Y" & Format(E0.Y, "0.000"))
+                            CrossPt = Ofs1.EP
+                            Ofs1.Intsec(Ofs2, CrossPt, Flg, Dist1, Dist2)
+                            swc.WriteLine("G01X" & Format(CrossPt.X, "0.000") & "Y" & Format(CrossPt.Y, "0.000"))
                         End If
                     End If
-                    P3 = L4.EP
+                    LastPt = Ofs2.EP
 
                 End If
 
             Next j
 
             If ARCflag2 = 1 Then
-                swc.WriteLine("G03X" & Format(ARC3.Ept.X, "0.000") & "Y" & Format(ARC3.Ept.Y, "0.000") & "I" & _
-                Format(ARC3.Cpt.X - ARC3.Spt.X, "0.000") & "J" & Format(ARC3.Cpt.Y - ARC3.Spt.Y, "0.000"))
+                swc.WriteLine("G03X" & Format(ExitArc.Ept.X, "0.000") & "Y" & Format(ExitArc.Ept.Y, "0.000") & "I" & _
+                Format(ExitArc.Cpt.X - ExitArc.Spt.X, "0.000") & "J" & Format(ExitArc.Cpt.Y - ExitArc.Spt.Y, "0.000"))
 
             End If
 
-            swc.WriteLine("G01X" & Format(P4.X, "0.000") & "Y" & Format(P4.Y, "0.000"))
+            swc.WriteLine("G01X" & Format(EndPt.X, "0.000") & "Y" & Format(EndPt.Y, "0.000"))
             swc.WriteLine("G00Z" & Format(RapidZ, "0.000"))
             swc.WriteLine("G00X0Y0")
             swc.WriteLine("M05")
