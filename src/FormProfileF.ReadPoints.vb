@@ -57,7 +57,7 @@ Partial Public Class FormProfileF
             For Each cell As String In {txtXV, txtYV, txtCorner, txtBX, txtBY, txtAng, txtBXV, txtBYV, txtAng2}
                 If cell <> "" And IsNumeric(cell) = False Then
                     If English = True Then
-                        MsgBox("There is crot value that is not crot number.", , "Error!")
+                        MsgBox("There is a value that is not a number.", , "Error!")
                     Else
                         MsgBox("数値でないデータがあります。", , "エラー！")
                     End If

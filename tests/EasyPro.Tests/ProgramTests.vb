@@ -288,6 +288,8 @@ Public Class ProgramTests
         Fill("txtLeng1", "20")
         Grid.Item(3, 1).Value = "8a"
         Assert.Equal({"数値でないデータがあります。"}, Press("btnDisp"))
+        English = True
+        Assert.Equal({"There is a value that is not a number."}, Press("btnDisp"))
     End Sub
 
     <Fact>
